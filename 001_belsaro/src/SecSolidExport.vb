@@ -1,0 +1,75 @@
+Imports System.Runtime.InteropServices
+Imports Autodesk.AutoCAD.Runtime
+Imports System.Data
+Imports System.Windows
+Imports Autodesk.AutoCAD.ApplicationServices
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports Autodesk.AutoCAD.EditorInput
+Imports Autodesk.AutoCAD.Geometry
+Public Module SecSolidExport
+
+	Public Sub SolidExportSub()
+		EchoString(ActEdt, "DS> Select Solids to Export ...", True)
+		Dim SlpFlt As New List(Of TypedValue)
+		SlpFlt.Add(New TypedValue(0, "3DSOLID"))
+
+		Dim FltDef As New SelectionFilter(SlpFlt.ToArray())
+		' Unlike SelectAll, this prompts the user to pick objects. The filter keeps only 3DSOLID
+		' entities.
+		Dim PrmRes As PromptSelectionResult = ActEdt.GetSelection(FltDef)
+		If PrmRes.Status <> PromptStatus.OK Then Exit Sub
+
+		' Row cells below are set by index, so column order here must match those indexes.
+		Dim DsoTbl As New DataTable
+		DsoTbl.TableName = "Solids"
+		DsoTbl.Columns.Add("ObjectId", GetType(String))
+		DsoTbl.Columns.Add("Changes", GetType(Integer))
+		DsoTbl.Columns.Add("Area", GetType(Double))
+		DsoTbl.Columns.Add("Centroid", GetType(String))
+		DsoTbl.Columns.Add("ExtMin", GetType(String))
+		DsoTbl.Columns.Add("ExtMax", GetType(String))
+		DsoTbl.Columns.Add("Moments", GetType(String))
+		DsoTbl.Columns.Add("Products", GetType(String))
+		DsoTbl.Columns.Add("Radii", GetType(String))
+		DsoTbl.Columns.Add("Volume", GetType(Double))
+
+		' The solids are only read, so the transaction is disposed without a commit before Excel
+		' is contacted.
+		Using TrsCrr As Transaction = ActDbs.TransactionManager.StartTransaction
+
+			For Each objID As ObjectId In PrmRes.Value.GetObjectIds
+
+				Dim DsoObj As Solid3d = objID.GetObject(OpenMode.ForRead)
+				Dim DsoRow As DataRow = DsoTbl.Rows.Add()
+				' The handle is written as a decimal number, not the hex form shown in the
+				' drawing.
+				DsoRow(0) = DsoObj.ObjectId.Handle.Value.ToString
+				DsoRow(1) = DsoObj.NumChanges
+				DsoRow(2) = DsoObj.Area
+
+				' Each vector is joined as X,Y,Z using N3, e.g. 1.5 becomes "1.500". N3 also adds
+				' group separators from the current culture.
+				DsoRow(3) = DsoObj.MassProperties.Centroid.X.ToString("N3") & "," & DsoObj.MassProperties.Centroid.Y.ToString("N3") & "," & DsoObj.MassProperties.Centroid.Z.ToString("N3")
+				DsoRow(4) = DsoObj.MassProperties.Extents.MinPoint.X.ToString("N3") & "," & DsoObj.MassProperties.Extents.MinPoint.Y.ToString("N3") & "," & DsoObj.MassProperties.Extents.MinPoint.Z.ToString("N3")
+				DsoRow(5) = DsoObj.MassProperties.Extents.MaxPoint.X.ToString("N3") & "," & DsoObj.MassProperties.Extents.MaxPoint.Y.ToString("N3") & "," & DsoObj.MassProperties.Extents.MaxPoint.Z.ToString("N3")
+				DsoRow(6) = DsoObj.MassProperties.MomentsOfIntertia.X.ToString("N3") & "," & DsoObj.MassProperties.MomentsOfIntertia.Y.ToString("N3") & "," & DsoObj.MassProperties.MomentsOfIntertia.Z.ToString("N3")
+				DsoRow(7) = DsoObj.MassProperties.ProductsOfIntertia.X.ToString("N3") & "," & DsoObj.MassProperties.ProductsOfIntertia.Y.ToString("N3") & "," & DsoObj.MassProperties.ProductsOfIntertia.Z.ToString("N3")
+				DsoRow(8) = DsoObj.MassProperties.RadiiOfGyration.X.ToString("N3") & "," & DsoObj.MassProperties.RadiiOfGyration.Y.ToString("N3") & "," & DsoObj.MassProperties.RadiiOfGyration.Z.ToString("N3")
+				DsoRow(9) = CType(DsoObj.MassProperties.Volume, Double)
+			Next
+
+		End Using
+
+		Using XlsPrg As New ExcelComDriver(False)
+
+			If XlsPrg.Connected Then
+				XlsPrg.ExportTable(DsoTbl)
+			Else
+				EchoString(ActEdt, XlsPrg.LastError, True)
+				MsgBox("Excel Does Not Appear Ready", MsgBoxStyle.Exclamation, "BELSARO Error")
+			End If
+		End Using
+
+	End Sub
+
+End Module
