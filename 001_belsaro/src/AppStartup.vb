@@ -82,7 +82,7 @@ Public Class AppStartup
             defaultListener.WriteLine("DS: Completing delayed hookup")
 
             ' Autoloading registration section utilizing the programmed product assembly information
-            Dim ProductPath As String = My.Application.Info.DirectoryPath & "\"
+            Dim ProductPath As String = My.Application.Info.DirectoryPath & IO.Path.DirectorySeparatorChar
             Dim ProductName As String = My.Application.Info.Description
             Dim ProductDLL As String = ProductPath & My.Application.Info.AssemblyName & ".dll"
 

@@ -106,7 +106,7 @@ Public Module AppSupport
         Dim StyFleAll As String() = Directory.GetFiles(StyPthSave, "*." & FilExt, SearchOption.TopDirectoryOnly)
         AllLst.AddRange(StyFleAll)
 
-        StyPthSave = My.Application.Info.DirectoryPath & "\Data"
+        StyPthSave = Path.Combine(My.Application.Info.DirectoryPath, "Data")
         StyFleAll = Directory.GetFiles(StyPthSave, "*." & FilExt, SearchOption.TopDirectoryOnly)
         AllLst.AddRange(StyFleAll)
 
@@ -347,7 +347,7 @@ Public Module AppSupport
 
             Dim ExePth As String = SupExtEditor.EnginePath(SupExtEditor.ActEdt) & "AcCoreConsole.exe"
             Dim ScrPth As String = Path.GetTempPath & "CoreCons.scr"
-            Dim DllPth As String = My.Application.Info.DirectoryPath & "\XLSUPP-AC" & AppNumSuf & ".dll"
+            Dim DllPth As String = Path.Combine(My.Application.Info.DirectoryPath, "XLSUPP-AC" & AppNumSuf & ".dll")
 
             For Each DwgItm As String In DwgLst
                 Dim ScpCmd As String = ""

@@ -275,7 +275,7 @@ Public Class ExcelComDriver
         ' GetTempFileName creates an empty file. Deleting it leaves a unique path, so a file there
         ' afterwards can only have been written by the add-in.
         File.Delete(TmpFil)
-        Dim XlsAdd As String = My.Application.Info.DirectoryPath & "\" & "belsaro.xla"
+        Dim XlsAdd As String = Path.Combine(My.Application.Info.DirectoryPath, "belsaro.xla")
         If IO.File.Exists(XlsAdd) Then
             Try
                 Dim Wbooks As Object = _AppObj.Workbooks

@@ -89,10 +89,10 @@ Public Class PriDwgUpdate
                     Do
                         strFile = sr.ReadLine()
                         If strFile <> "" Then
-                            ' A line without a backslash is taken as relative to the list file's
+                            ' A line without a path separator is taken as relative to the list file's
                             ' folder. For example, "a.dwg" read from Jobs\list.txt becomes
                             ' Jobs\a.dwg.
-                            If InStr(strFile, "\") = 0 Then strFile = Path.GetDirectoryName(dlgLst.FileName) & "\" & strFile
+                            If InStr(strFile, "\") = 0 AndAlso InStr(strFile, "/") = 0 Then strFile = Path.Combine(Path.GetDirectoryName(dlgLst.FileName), strFile)
                             If Not SrcLst.Items.Contains(strFile) Then SrcLst.Items.Add(strFile)
                         End If
                     Loop While Not strFile Is Nothing

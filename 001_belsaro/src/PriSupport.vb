@@ -333,7 +333,7 @@ Module PriSupport
                     Dim xTVLst() As Int16 = {0, 0, 0, 0, 0, 0, 0, 0}
                     Dim xVLst() As Object = {Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}
                     Dim xInsert As BlockReference = xOid.GetObject(OpenMode.ForRead)
-                    If SupExtEntity.XdataGet(xInsert, "ALVOVEX_BELSARO", xTVLst, xVLst) Then
+                    If SupExtEntity.XdataGet(xInsert, AppNam, xTVLst, xVLst) Then
                         Dim xLnkDat As LinkDataType = LinkDataEval(xVLst)
                         Dim xKeyStr As String = Nothing
                         Dim xAddIt As Boolean = False
@@ -341,9 +341,9 @@ Module PriSupport
                             xAddIt = True
                             xKeyStr = xLnkDat.FilAct
                         ElseIf (GenSystem.FileExists(xLnkDat.FilAct)) Then
-                            ' Local paths are upper-cased so different casings of one file share a
-                            ' group. Online document keys keep their case.
-                            xKeyStr = xLnkDat.FilAct.ToUpper
+                            ' Local paths keep their case, so the key still names the file where file
+                            ' names are case-sensitive. Online document keys keep their case too.
+                            xKeyStr = xLnkDat.FilAct
                             xAddIt = True
                         End If
                         If (xAddIt And (xKeyStr IsNot Nothing)) Then
@@ -428,7 +428,7 @@ Module PriSupport
                                             '
                                             Dim xTVLst() As Int16 = {0, 0, 0, 0, 0, 0, 0, 0}
                                             Dim xVLst() As Object = {Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing, Nothing}
-                                            If SupExtEntity.XdataGet(xIns, "ALVOVEX_BELSARO", xTVLst, xVLst) Then
+                                            If SupExtEntity.XdataGet(xIns, AppNam, xTVLst, xVLst) Then
                                                 ' Slot 5 of the link's xdata is overwritten as a
                                                 ' string (DXF 1000) holding the workbook time
                                                 ' reported by Excel.
@@ -468,13 +468,13 @@ Module PriSupport
 
     ''' <summary>
     ''' Queues linked blocks for refresh, then runs UpdateCollection. The filter keeps only block
-    ''' references that carry the ALVOVEX_BELSARO xdata.
+    ''' references that carry the AppNam xdata.
     ''' </summary>
     Public Sub UpdateDrawing(PrcAll As Boolean)
 
         Dim xFltLst As New List(Of TypedValue)
         xFltLst.Add(New TypedValue(DxfCode.Start, "INSERT"))
-        xFltLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, "ALVOVEX_BELSARO"))
+        xFltLst.Add(New TypedValue(DxfCode.ExtendedDataRegAppName, AppNam))
         Dim xFlt As New SelectionFilter(xFltLst.ToArray)
         Dim xSel As PromptSelectionResult = Nothing
         If (Not PrcAll) Then
@@ -495,7 +495,7 @@ Module PriSupport
             Using xTrans As Transaction = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
                 For Each xOid As ObjectId In xOidLst
                     Dim xInsert As BlockReference = xOid.GetObject(OpenMode.ForWrite)
-                    If SupExtEntity.XdataGet(xInsert, "ALVOVEX_BELSARO", xTVLst, xVLst) Then
+                    If SupExtEntity.XdataGet(xInsert, AppNam, xTVLst, xVLst) Then
                         Dim xLnkVal As LinkDataType = LinkDataEval(xVLst)
                         ' Only links whose option is "0" are considered.
                         If (xLnkVal.LnkOpt = "0") Then

@@ -41,10 +41,10 @@ Public Class SecAnnoLinkMake
                 MulRow.Text = XlsSel.Rows.Count
                 MulCol.Text = XlsSel.Columns.Count
             End If
-            ' A workbook that was never saved has a FullName with no backslash, so the file path
+            ' A workbook that was never saved has a FullName with no path separator, so the file path
             ' stored in the link data would not be a path.
             If XlsAct.ActiveWorkbook.Saved = False AndAlso
-                    InStr(XlsFil.Text, "\") = 0 Then
+                    InStr(XlsFil.Text, "\") = 0 AndAlso InStr(XlsFil.Text, "/") = 0 Then
                 MsgBox("Your Excel file does not appear to be saved.  Switch" &
                         vbCrLf & "to Excel and save to a valid file/path/name.",
                         MsgBoxStyle.Exclamation)

@@ -58,7 +58,7 @@ Public Class PriAuditLinks
         XlsRef_Click(Nothing, Nothing) : XlsAll_Click(Nothing, Nothing)
         Dim FltLst As New List(Of TypedValue)
         ' Only block references carrying xdata for this application pass the filter.
-        FltLst.Add(New TypedValue(0, "INSERT")) : FltLst.Add(New TypedValue(1001, "ALVOVEX_BELSARO"))
+        FltLst.Add(New TypedValue(0, "INSERT")) : FltLst.Add(New TypedValue(1001, AppSupport.AppNam))
         Dim SelFlt As New SelectionFilter(FltLst.ToArray)
         Dim SelSet As PromptSelectionResult = ActEdt.GetSelection(SelFlt)
         ' On a cancelled selection Value is Nothing. Both grids are already reset, with every name
@@ -68,7 +68,7 @@ Public Class PriAuditLinks
             Using ActTrx As Transaction = ActDbs.TransactionManager.StartTransaction
                 For Each SelTsr As ObjectId In SelSet.Value.GetObjectIds
                     'READ XDATA TO CONFIRM SPREADSHEET LINKS
-                    Dim LnkNam As String = CStr(CType(CType(SelTsr.GetObject(OpenMode.ForRead), Entity).GetXDataForApplication("ALVOVEX_BELSARO").AsArray()(4), TypedValue).Value)
+                    Dim LnkNam As String = CStr(CType(CType(SelTsr.GetObject(OpenMode.ForRead), Entity).GetXDataForApplication(AppSupport.AppNam).AsArray()(4), TypedValue).Value)
                     'CHECK SPREADSHEET SECTION
                     For row As Integer = 0 To XlsGrd.RowCount - 1
                         ' Names are unique within a workbook, so the first match is the only one.
@@ -98,7 +98,7 @@ Public Class PriAuditLinks
             'EVALUATE EACH SELECTED FILE
             For Each curDwg As String In dlgOpen.FileNames
                 'CHECK VERSION OF CURRENT DRAWING
-                If DwgVersInt(curDwg) > DwgVersMax() Then
+                If DwgVersInt(curDwg) <= DwgVersMax() Then
                     ' The database is built without a default drawing and is not tied to a
                     ' document, so the file is read without opening it in the editor.
                     Using DwgDbs As New Database(False, True)

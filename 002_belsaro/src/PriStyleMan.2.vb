@@ -186,7 +186,7 @@ Partial Public Class PriStyleMan
     Private Sub StyKillExt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StyDel.Click
         ' The check ignores case, so no casing of "!defaults" can be deleted.
         If StyLst.Text.ToLower <> "!defaults" Then
-            Dim cfgfile As String = My.Application.Info.DirectoryPath & "\Data\" & StyLst.Text & ".XSF"
+            Dim cfgfile As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Data", StyLst.Text & ".XSF")
             ' The list entry is removed and the controls cleared only when the file was actually
             ' on disk.
             If IO.File.Exists(cfgfile) Then
@@ -211,8 +211,8 @@ Partial Public Class PriStyleMan
         ' blank entry and an all-space entry all save nothing.
         If stnam <> "" Then
             Dim GoodToGo As Boolean = True
-            ' LCase makes the extension lower case, so the file is "<name>.xsf".
-            Dim cfgfile As String = My.Application.Info.DirectoryPath & "\Data\" & stnam & "." & LCase("XSF")
+            ' The file is "<name>.XSF", the extension that FindStylesAll and the delete and load checks use.
+            Dim cfgfile As String = IO.Path.Combine(My.Application.Info.DirectoryPath, "Data", stnam & ".XSF")
             If IO.File.Exists(cfgfile) Then
                 ' With Option Strict Off, the masked attribute value counts as True when the
                 ' read-only bit is set, so an existing read-only file blocks the save.

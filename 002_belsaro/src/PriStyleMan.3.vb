@@ -39,7 +39,7 @@ Partial Public Class PriStyleMan
                         DrawLine.Checked = True
                 End Select
                 'If not user style then disable save and delete buttons
-                If Not System.IO.File.Exists(My.Application.Info.DirectoryPath & "\Data\" & StyLst.Text & ".XSF") Then
+                If Not System.IO.File.Exists(System.IO.Path.Combine(My.Application.Info.DirectoryPath, "Data", StyLst.Text & ".XSF")) Then
                     StySav.Enabled = False
                     StyDel.Enabled = False
                 Else

@@ -66,16 +66,16 @@ Public Class SecLayReportDia
 
                 'directory ahol a bitmap-ek vannak
                 Dim ExcFld As String = My.Computer.FileSystem.SpecialDirectories.Temp 'könyvtár
-                Dim ExcUsd As String = ExcFld + "\layuse.bmp"
-                Dim ExcUnd As String = ExcFld + "\layunu.bmp"
-                Dim ExcFzd As String = ExcFld + "\layfrz.bmp"
-                Dim ExcLkd As String = ExcFld + "\layloc.bmp"
-                Dim ExcNpd As String = ExcFld + "\laynop.bmp"
-                Dim ExcOfd As String = ExcFld + "\layoff.bmp"
-                Dim ExcOnd As String = ExcFld + "\layone.bmp"
-                Dim ExcPld As String = ExcFld + "\layplt.bmp"
-                Dim ExcThd As String = ExcFld + "\laythw.bmp"
-                Dim ExcUld As String = ExcFld + "\layunl.bmp"
+                Dim ExcUsd As String = IO.Path.Combine(ExcFld, "layuse.bmp")
+                Dim ExcUnd As String = IO.Path.Combine(ExcFld, "layunu.bmp")
+                Dim ExcFzd As String = IO.Path.Combine(ExcFld, "layfrz.bmp")
+                Dim ExcLkd As String = IO.Path.Combine(ExcFld, "layloc.bmp")
+                Dim ExcNpd As String = IO.Path.Combine(ExcFld, "laynop.bmp")
+                Dim ExcOfd As String = IO.Path.Combine(ExcFld, "layoff.bmp")
+                Dim ExcOnd As String = IO.Path.Combine(ExcFld, "layone.bmp")
+                Dim ExcPld As String = IO.Path.Combine(ExcFld, "layplt.bmp")
+                Dim ExcThd As String = IO.Path.Combine(ExcFld, "laythw.bmp")
+                Dim ExcUld As String = IO.Path.Combine(ExcFld, "layunl.bmp")
 
                 'állapottáblás háttérkép képzése
                 If UseBmp.Checked Then

@@ -100,7 +100,7 @@ Partial Public Class SecLayerImport
 						' Text with commas is read as R,G,B, e.g. "255,128,0". Each part must be
 						' 0–255, and any count other than three leaves the colour unchanged.
 						If LayTmp.Contains(",") Then  'True Color encoding:
-							Dim ColStp = New List(Of String)(LayTmp.Split(",", StringSplitOptions.None))
+							Dim ColStp = New List(Of String)(LayTmp.Split({","}, StringSplitOptions.None))
 							If ColStp.Count = 3 Then
 								LayT.Color = Autodesk.AutoCAD.Colors.Color.FromRgb(CType(ColStp(0), Byte), CType(ColStp(1), Byte), CType(ColStp(2), Byte))
 							End If

@@ -94,8 +94,8 @@ Public Class SecPathReplace
               ' At end of file ReadLine returns Nothing, which equals "" in VB. Continue Do then
               ' reaches the Until test and ends the loop.
               If InpStr = "" Then Continue Do
-              ' A line without a backslash is taken as relative to the list file's folder.
-              If InStr(InpStr, "\") = 0 Then InpStr = Path.GetDirectoryName(.FileName) + "\" + InpStr
+              ' A line without a path separator is taken as relative to the list file's folder.
+              If InStr(InpStr, "\") = 0 AndAlso InStr(InpStr, "/") = 0 Then InpStr = Path.Combine(Path.GetDirectoryName(.FileName), InpStr)
               If Not SrcLst.Items.Contains(InpStr) Then SrcLst.Items.Add(InpStr)
             Loop Until InpStr Is Nothing
             sr.Close()

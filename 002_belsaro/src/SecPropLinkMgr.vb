@@ -70,7 +70,7 @@ Public Class SecPropLinkMgr
             If ActXLS.ActiveWorkbook.Saved = False Then
                 ' An unsaved workbook with no path in its full name has never been saved to disk.
                 ' A saved one with pending changes does not trigger this warning.
-                If InStr(ProcFile.Text, "\") = 0 Then
+                If InStr(ProcFile.Text, "\") = 0 AndAlso InStr(ProcFile.Text, "/") = 0 Then
                     MsgBox("Your Excel file does not appear to be saved.  Switch" _
                          & vbCrLf & "to Excel and save to a valid file/path/name.", vbExclamation)
                 End If
@@ -407,7 +407,7 @@ Public Class SecPropLinkMgr
                             ' Group code 1001 names the registered application and 1000 holds the
                             ' string key. A key already stored on the entity is reused, so rules
                             ' keep pointing at the same object.
-                            If XdataGet(tldEnt, "DSTP_BELSARO", tvTypes, tvValues) Then
+                            If XdataGet(tldEnt, "DSAC_SRCKEY", tvTypes, tvValues) Then
                                 ObjKey = tvValues(1)
                             Else
                                 ObjKey = GenDateTime.DateTimeKey(Nothing)

@@ -72,9 +72,9 @@ Partial Public Module AppConsSupp
         ' cannot be resolved gives "".
         Dim RtnVal As String = ""
         Dim RtnDir As String = System.IO.Path.GetDirectoryName(BasNam)
-        RtnDir = CStr(RtnDir & IIf(RtnDir.EndsWith("\"), "", "\"))
+        RtnDir = CStr(RtnDir & IIf(RtnDir.EndsWith(IO.Path.DirectorySeparatorChar), "", IO.Path.DirectorySeparatorChar))
         Try
-            RtnVal = System.IO.Path.GetFullPath(RtnDir & RelNam)
+            RtnVal = System.IO.Path.GetFullPath(RtnDir & RelNam.Replace("\"c, IO.Path.DirectorySeparatorChar))
         Catch ExcSub1 As Exception
 
         End Try
@@ -91,12 +91,12 @@ Partial Public Module AppConsSupp
         Dim RelBol As Boolean = False
 
         ' Names starting with "." are relative, as are names without a colon that are not "\\"
-        ' network paths. A name with a colon counts as relative only when it has no directory
-        ' part.
+        ' network paths or "/" rooted paths. A name with a colon counts as relative only when it
+        ' has no directory part.
         If ChkNam.StartsWith(".") Then
             RelBol = True
         ElseIf Not ChkNam.Contains(":") Then
-            If Not ChkNam.StartsWith("\\") Then
+            If Not ChkNam.StartsWith("\\") AndAlso Not ChkNam.StartsWith("/") Then
                 RelBol = True
             End If
         Else
@@ -243,6 +243,7 @@ Partial Public Module AppConsSupp
 
 #Region "General System functions"
     Public Sub DoEvents()
+        System.Windows.Forms.Application.DoEvents()
     End Sub
 #End Region
 End Module

@@ -5,25 +5,32 @@ Imports Autodesk.AutoCAD.EditorInput
 Imports Autodesk.AutoCAD.Geometry
 
 Imports System.Drawing.Imaging
+Imports System.Runtime.CompilerServices
 Imports System.Runtime.InteropServices
 
 Partial Public Module AppConsSupp
-    Public Const IsDemo As Boolean = False
-    Public Const AppKey As String = "BELSARO"
-    Public Const AppNam As String = "ALVOVEX_BELSARO"
-    Public Const AppPntDec As Integer = 8
-    Public AppPrcLst As New List(Of ObjectId)
-    Public StySet As Dictionary(Of String, String)
-    Public Const OleStr As String = "Excel.Application"
     Public RegBas As String = "HKEY_CURRENT_USER\Software\AlreMex\"
 
     ''' <summary>
-    ''' These are read once, when the module is first used, from the document active at that moment.
-    ''' The shown code does not refresh them when another drawing becomes active.
+    ''' These follow the active document: each read gives its database, its editor and the top
+    ''' transaction of its database, or Nothing when no document is open (ActTrn also when no
+    ''' transaction is).
     ''' </summary>
-    Public ActDbs As Database = DocumentManager.MdiActiveDocument.Database
-    Public ActEdt As Editor = DocumentManager.MdiActiveDocument.Editor
-    Public ActTrn As Transaction = DocumentManager.MdiActiveDocument.Database.TransactionManager.TopTransaction
+    Public ReadOnly Property ActDbs As Database
+        Get
+            Return DocumentManager.MdiActiveDocument?.Database
+        End Get
+    End Property
+    Public ReadOnly Property ActEdt As Editor
+        Get
+            Return DocumentManager.MdiActiveDocument?.Editor
+        End Get
+    End Property
+    Public ReadOnly Property ActTrn As Transaction
+        Get
+            Return DocumentManager.MdiActiveDocument?.Database.TransactionManager.TopTransaction
+        End Get
+    End Property
 
     Private WmfAli As String = ""
     Private WmfCol As Long
@@ -436,6 +443,7 @@ Partial Public Module AppConsSupp
         Return CShort(Marshal.SizeOf(GetType(IntPtr)) * 8)
     End Function
 
+    <Extension()>
     Public Sub EchoString(CurEdt As Editor, Prompt As String, Optional EndRet As Boolean = True)
         ' Starts with a carriage return. With EndRet False it also ends with one instead of a line
         ' feed, so the next message starts on the same line.
@@ -459,7 +467,7 @@ Partial Public Module AppConsSupp
         If GetSystemVariable("DWGTITLED") = 1 Then
             RtnStr = CStr(GetSystemVariable("DWGPREFIX"))
         Else
-            RtnStr = CStr(GetSystemVariable("MYDOCUMENTSPREFIX") & "\")
+            RtnStr = CStr(GetSystemVariable("MYDOCUMENTSPREFIX") & IO.Path.DirectorySeparatorChar)
         End If
         Return RtnStr
     End Function
@@ -494,6 +502,7 @@ Partial Public Module AppConsSupp
     ''' the 1001 entry for the application name. When the entity has no data for AppNam, False is
     ''' returned and both arrays are left unchanged.
     ''' </summary>
+    <Extension()>
     Public Function XdataGet(PrcEnt As Entity, AppNam As String, ByRef RetTyp As Array, ByRef RetDat As Array) As Boolean
         Dim OrgDat As Array,
             RtnBol As Boolean = False,
@@ -524,6 +533,7 @@ Partial Public Module AppConsSupp
     ''' first pair must be the 1001 name entry. AddTyp and AddDat must have the same length. PrcEnt
     ''' must be open for write, and any failure returns False.
     ''' </summary>
+    <Extension()>
     Public Function XdataSet(ByRef PrcEnt As Entity, AddTyp As Array, AddDat As Array) As Boolean
         Dim RtnBol As Boolean = False,
             TrnCad As Transaction = ActDbs.TransactionManager.TopTransaction
