@@ -3,7 +3,7 @@
 # under Mono. Run it under an X server (xvfb-run -a bash test.sh), since the dialogs are real forms.
 set -euo pipefail
 cd "$(dirname "$0")"
-dotnet build belsaro.slnx -v q -nologo
+dotnet build tests/belsaro.Tests/belsaro.Tests.vbproj -v q -nologo
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe)
 # The tests run with a home of their own: Mono keeps the registry under $HOME/.mono/registry.
 HOME=$(mktemp -d) mono "$runner" bin/belsaro.Tests.dll -noshadow -parallel none
