@@ -168,7 +168,7 @@ Module SecBlockList
             iCv.Interactive = True
             iCv.Calculation = -4105
             iCv.ScreenUpdating = True
-            Call AppActivate(iCv.Caption)
+            Call AppActivate(Process.GetProcessesByName("EXCEL")(0).Id)
             Call ExcelStop(iCv)
         End Try
 
@@ -238,8 +238,8 @@ Module SecBlockList
     Private Sub ExcelStop(ByVal RelObj As Object)
         ' UserControl is set so Excel stays open for the user after its reference is released.
         RelObj.UserControl = True
-        Call System.Runtime.InteropServices.Marshal.ReleaseComObject(RelObj)
-        Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(RelObj)
+        Call GenMarshal.ReleaseObject(RelObj)
+        If System.Runtime.InteropServices.Marshal.IsComObject(RelObj) Then Call System.Runtime.InteropServices.Marshal.FinalReleaseComObject(RelObj)
 
         RelObj = Nothing
         ' Collecting twice lets finalizers of COM wrappers run before the second pass.

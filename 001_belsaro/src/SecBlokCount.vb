@@ -75,7 +75,7 @@ Public Class SecBlokCount
             ' Excel not installed or Version Lower then 2000
             MsgBox("Microsoft Excel Version Not Supported" & vbCrLf & "This application requires Excel 2000 or higher.", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly)
         End If
-        AppActivate(ExlApp.Caption)
+        AppActivate(Process.GetProcessesByName("EXCEL")(0).Id)
         GenMarshal.ReleaseObject(ExlApp)
         EchoString(ActEdt, "XL2CADTBC command finished", True)
         Me.Close()

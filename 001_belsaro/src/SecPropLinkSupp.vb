@@ -140,7 +140,7 @@ Public Module SecPropLinkSupp
     End Function
 
     Public Sub UpdateAll()
-
+        WrkCol.Clear()
         Using acDb As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
             Using acTrans As Transaction = acDb.TransactionManager.StartTransaction()
 

@@ -13,10 +13,10 @@ Friend Module SecSessions
 
         Dim TerCnt As Integer = 0
 
-        ' An Excel process with no main window reports an empty title. Any session whose title the
-        ' check rejects is killed outright, and unsaved work is lost.
+        ' An Excel process with no main window reports an empty title (Mono: "null", so the missing
+        ' window is tested too). Any session found untitled is killed outright, and unsaved work is lost.
         For Each TmpPrc As Process In Process.GetProcessesByName("EXCEL")
-            If IsInvalid(TmpPrc.MainWindowTitle) Then
+            If IsInvalid(TmpPrc.MainWindowTitle) OrElse TmpPrc.MainWindowHandle = IntPtr.Zero Then
                 EchoString(ActEdt, "DS> Terminating (" & CStr(TmpPrc.Id) & ")", True)
                 TmpPrc.Kill()
                 TerCnt += 1

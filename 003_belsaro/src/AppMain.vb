@@ -89,8 +89,8 @@ Public Class AppStartup
                 If AppPrcLst.Count > 0 Then
                     '   DS> Processing List not Empty
                     Dim StrDat As DateTime = Now
-                    ' Keys are upper-cased paths, so links naming one workbook with different
-                    ' letter case share one entry, and each workbook is opened once.
+                    ' Keys are the paths as stored, which FileOpen is given, so each workbook is
+                    ' opened once and the key still names it where file names are case-sensitive.
                     Dim FilLst As New SortedDictionary(Of String, List(Of LinkDataType))
                     Using Trn As Transaction = ActDbs.TransactionManager.StartTransaction
                         '   DS> Build List / Hierarchy of Links, Files and Ranges to be Processed
@@ -105,13 +105,13 @@ Public Class AppStartup
                                     ' The insert id is kept with its link data so the block can be
                                     ' reopened while looping by workbook.
                                     LnkDat.InsOid = Ent
-                                    If Not FilLst.ContainsKey(LnkDat.FilAct.ToUpper) Then
+                                    If Not FilLst.ContainsKey(LnkDat.FilAct) Then
                                         '   DS> If File is New Add Key / Empty Range List 
                                         Dim RngLst As New List(Of LinkDataType)(New LinkDataType() {LnkDat})
-                                        FilLst.Add(LnkDat.FilAct.ToUpper, RngLst)
+                                        FilLst.Add(LnkDat.FilAct, RngLst)
                                     Else
-                                        '   DS> If File's Actual Key (all caps) Found ... Add
-                                        FilLst.Item(LnkDat.FilAct.ToUpper).Add(LnkDat)
+                                        '   DS> If File's Actual Key Found ... Add
+                                        FilLst.Item(LnkDat.FilAct).Add(LnkDat)
                                     End If
                                 End If
                             End If

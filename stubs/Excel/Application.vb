@@ -10,7 +10,8 @@
 ' The workbook a user has open before a command runs is given by environment variables, read when a
 ' session starts:
 '   XLSTANDIN_WORKBOOK    path of an .xlsx that the session opens and makes active
-'   XLSTANDIN_SELECTION   the selection in it, e.g. Sheet1!B2:D5 (without a sheet: the active sheet)
+'   XLSTANDIN_SELECTION   the selection in it, e.g. Sheet1!B2:D5 (without a sheet: the active sheet),
+'                         or a picture on a sheet by its name, e.g. Sheet1!Picture 1
 '   XLSTANDIN_ACTIVECELL  the active cell, e.g. C3 (optional; by default the selection's first cell)
 
 ''' <summary>
@@ -187,8 +188,12 @@ Public Class Application
         End Get
     End Property
 
-    Public ReadOnly Property Selection As Range
+    ''' <summary>
+    ''' The active sheet's selected range, or its selected picture.
+    ''' </summary>
+    Public ReadOnly Property Selection As Object
         Get
+            If ActiveSheet?.SelPic IsNot Nothing Then Return ActiveSheet.SelPic
             Return ActiveSheet?.SelRng
         End Get
     End Property

@@ -271,6 +271,7 @@ Public Class Range
     ''' </summary>
     Public Sub [Select]()
         Sht.SelRng = Sht.Span(R1, C1, R2, C2)
+        Sht.SelPic = Nothing
         Sht.ActCel = Sht.Span(R1, C1, R1, C1)
         Sht.Activate()
     End Sub

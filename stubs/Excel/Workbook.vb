@@ -110,14 +110,17 @@ Public Class Workbook
     End Function
 
     ''' <summary>
-    ''' The range of an address such as Sheet1!B2:D5, 'My sheet'!C3 or B2 (on the active sheet).
+    ''' The range of an address such as Sheet1!B2:D5, 'My sheet'!C3 or B2 (on the active sheet), or
+    ''' the picture of that name on the sheet (Sheet1!Picture 1).
     ''' </summary>
-    Friend Function Locate(AdrStr As String) As Range
+    Friend Function Locate(AdrStr As String) As Object
         Dim SepIdx As Integer = AdrStr.LastIndexOf("!"c)
         If SepIdx < 0 Then Return ActSht.Range(AdrStr)
         Dim ShtNam As String = AdrStr.Substring(0, SepIdx).TrimStart("="c)
         If ShtNam.StartsWith("'") AndAlso ShtNam.EndsWith("'") Then ShtNam = ShtNam.Substring(1, ShtNam.Length - 2).Replace("''", "'")
-        Return Sheet(XlsBok.Worksheet(ShtNam)).Range(AdrStr.Substring(SepIdx + 1))
+        Dim WrkSht As Worksheet = Sheet(XlsBok.Worksheet(ShtNam))
+        If WrkSht.XlsSht.Pictures.Contains(AdrStr.Substring(SepIdx + 1)) Then Return New Picture(WrkSht)
+        Return WrkSht.Range(AdrStr.Substring(SepIdx + 1))
     End Function
 
     Public ReadOnly Property Name As String

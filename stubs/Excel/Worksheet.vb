@@ -1,6 +1,6 @@
-' Stand-in for Excel's Sheets collection, Worksheet, Shapes (pictures only) and ListObject (a table's
-' name). A worksheet is a ClosedXML sheet; it keeps its own selection and active cell, as an Excel
-' window does for each sheet.
+' Stand-in for Excel's Sheets collection, Worksheet, Shapes (pictures only), Picture (a selected
+' picture) and ListObject (a table's name). A worksheet is a ClosedXML sheet; it keeps its own
+' selection and active cell, as an Excel window does for each sheet.
 
 ''' <summary>
 ''' A workbook's sheets, 1-based, by index or by name.
@@ -57,6 +57,8 @@ Public Class Worksheet
     Friend ReadOnly XlsSht As IXLWorksheet
     Friend SelRng As Range
     Friend ActCel As Range
+    ' A selected picture stands for the selection instead of SelRng, until a range is selected.
+    Friend SelPic As Picture
 
     Friend Sub New(WrkBok As Workbook, XlsSht As IXLWorksheet)
         Me.WrkBok = WrkBok
@@ -185,6 +187,27 @@ Public Class Shapes
         ' 96 pixels an inch, 72 points.
         WrkSht.XlsSht.AddPicture(Filename).MoveTo(CInt(Left * 4 / 3), CInt(Top * 4 / 3)).WithSize(CInt(Width * 4 / 3), CInt(Height * 4 / 3))
         WrkSht.WrkBok.Saved = False
+    End Sub
+
+End Class
+
+''' <summary>
+''' A picture on a sheet, as the selection when it is selected.
+''' </summary>
+Public Class Picture
+
+    Private ReadOnly WrkSht As Worksheet
+
+    Friend Sub New(WrkSht As Worksheet)
+        Me.WrkSht = WrkSht
+    End Sub
+
+    ''' <summary>
+    ''' Makes the picture the selection; its sheet and workbook become active.
+    ''' </summary>
+    Public Sub [Select]()
+        WrkSht.SelPic = Me
+        WrkSht.Activate()
     End Sub
 
 End Class
