@@ -13,7 +13,7 @@ Public Class ExcelComDriver
     Private _Disposed As Boolean = False
 
     Public Sub Activate()
-        AppActivate(_AppObj.Caption)
+        AppActivate(Process.GetProcessesByName("EXCEL")(0).Id)
     End Sub
 
     Public Property AppOpened As Boolean

@@ -48,7 +48,6 @@ Public Class PriProperties
         Else
             MsgBox("Designated File Does Not Exist! ", MsgBoxStyle.Exclamation, "BELSARO Error")
             ' The dialog stays open so another file can be chosen.
-            AppPrcLst.Clear()
         End If
     End Sub
     Private Sub Cancel_Click(sender As System.Object, e As System.EventArgs) Handles Cancel.Click

@@ -181,6 +181,7 @@ Public Class SecBlokPlace
                 Dim InsBlkRec As BlockTableRecord = BlockRecByName(ActDbs, TxtBlk, OpenMode.ForWrite)
                 Dim InsEnt As Entity = AddInsert(ActSpc, InsBlkRec, InsPnt, TxtScl, TxtRot, AttDic)
 
+                InsEnt.Layer = TxtLay
                 InsEnt.ColorIndex = TxtCol
 ' Every skip jumps here so the loop moves on to the next row.
 SkpRow:

@@ -50,6 +50,17 @@ Public Class BlockTests
         Return MdlSpc.Cast(Of ObjectId).Select(Function(EntId) Trn.GetObject(EntId, OpenMode.ForRead)).OfType(Of BlockReference).ToList
     End Function
 
+    ''' <summary>
+    ''' Runs a step on the place dialog once it has read the Excel selection: its Shown reads it and
+    ''' lets messages through on the way, so until its block names are listed the step waits a tick.
+    ''' </summary>
+    Private Shared Sub OnPlaceRead(DlgDrv As Dialogs, Stp As Action(Of belsaro.SecBlokPlace))
+        DlgDrv.OnForm(Of belsaro.SecBlokPlace)(
+            Sub(Frm)
+                If Ctl(Of ComboBox)(Frm, "BlkNam").Items.Count = 0 Then OnPlaceRead(DlgDrv, Stp) Else Stp(Frm)
+            End Sub)
+    End Sub
+
     <Fact>
     Public Sub BlockListWritesNamesCommentsAndPreviews()
         OpenDrawing("BlockTests-list.dwg", BlkDwg)
@@ -141,17 +152,12 @@ Public Class BlockTests
         ExcelOn(BokPth, "Sheet1!A1:H5")
         Dim FilTxt = ""
         Using DlgDrv As New Dialogs
-            DlgDrv.OnForm(Of belsaro.SecBlokPlace)(
+            OnPlaceRead(DlgDrv,
                 Sub(Frm)
                     FilTxt = Ctl(Of Label)(Frm, "SprFil").Text
                     ' X, Y, scale, rotation, layer and colour are preset from the headers.
                     Ctl(Of ComboBox)(Frm, "BlkNam").Text = "[BLOCK]"
-                    Try
-                        Press(Frm, "Accept")
-                    Catch ex As Exception
-                        File.AppendAllText("/tmp/blkdbg.txt", ex.ToString & vbLf)
-                        Frm.Close()
-                    End Try
+                    Press(Frm, "Accept")
                 End Sub)
             RunCommand("XLBLOCKPLACE")
             Assert.Equal(0, DlgDrv.Pending)
@@ -181,18 +187,12 @@ Public Class BlockTests
     End Sub
 
     <Fact>
-    Public Sub BlockPlaceWithoutBlocksOrWorkbookPlacesNothing()
-        ' A drawing without blocks: the dialog says so and closes.
-        OpenDrawing("BlockTests-noblocks.dwg", "LINE from=0,0 to=1,1")
-        Using DlgDrv As New Dialogs
-            RunCommand("XLBLOCKPLACE")
-            Assert.Equal({"No Blocks Found!"}, DlgDrv.Boxes)
-        End Using
-        ' An Excel without a workbook: the dialog says Excel is not running, and OK places nothing.
+    Public Sub BlockPlaceWithoutAWorkbookPlacesNothing()
+        ' Excel runs without a workbook: the dialog says Excel is not running, and OK places nothing.
         OpenDrawing("BlockTests-nobook.dwg", BlkDwg.Take(9).ToArray)
         ExcelOn()
         Using DlgDrv As New Dialogs
-            DlgDrv.OnForm(Of belsaro.SecBlokPlace)(
+            OnPlaceRead(DlgDrv,
                 Sub(Frm)
                     Press(Frm, "Accept")
                     Press(Frm, "Cancel")

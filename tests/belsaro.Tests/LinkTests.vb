@@ -12,6 +12,15 @@ Imports Xunit
 <Collection("Host")>
 Public Class LinkTests
 
+    ''' <summary>
+    ''' A file of this class's folder in the tests' folder, so that its style files are listed for
+    ''' its drawings only.
+    ''' </summary>
+    Private Shared Function Mine(FilNam As String) As String
+        Directory.CreateDirectory(Path.Combine(WorkDir, "LinkTests"))
+        Return Path.Combine("LinkTests", FilNam)
+    End Function
+
     ''' <summary>Pumps the dialogs' messages until no form of type T is open (a modeless dialog).</summary>
     Private Shared Sub WaitClosed(Of T As Form)()
         Dim EndTim = Date.Now.AddSeconds(60)
@@ -90,8 +99,8 @@ Public Class LinkTests
 
     <Fact>
     Public Sub CreateDrawsTheSelectionIntoALinkedBlock()
-        Dim DwgPth = OpenDrawing("LinkTests-create.dwg")
-        Dim BokPth = MakeBook("LinkTests-create.xlsx", "A1", "Part", "B1", "Qty", "A2", "Bolt", "B2", 4, "A3", "Nut", "B3", 12)
+        Dim DwgPth = OpenDrawing(Mine("LinkTests-create.dwg"))
+        Dim BokPth = MakeBook(Mine("LinkTests-create.xlsx"), "A1", "Part", "B1", "Qty", "A2", "Bolt", "B2", 4, "A3", "Nut", "B3", 12)
         ' A style beside the drawing: half scale, texts on a layer of their own.
         Dim StyLns = File.ReadAllLines(Path.Combine(Host.Folder, "Data", "!defaults.XSF"))
         StyLns(Array.IndexOf(StyLns, "PntScale") + 1) = "0.50"
@@ -100,7 +109,7 @@ Public Class LinkTests
         ExcelOn(BokPth, "Sheet1!A1:B3")
         ' The user has Excel open on the workbook.
         CreateObject("Excel.Application")
-        Dim FilTxt = "", SizTxt = "", RngTxt = "", StaTxt = "", SclTxt = ""
+        Dim FilTxt = "", SizTxt = "", RngTxt = "", StaTxt = "", SclTxt = "", StyNms As String() = Nothing
         Using DlgDrv As New Dialogs, MainWnd = MainWindow()
             DlgDrv.OnForm(Of belsaro.PriCreateNew)(
                 Sub(Frm)
@@ -108,6 +117,7 @@ Public Class LinkTests
                     SizTxt = Ctl(Of Label)(Frm, "SelAre").Text
                     RngTxt = Ctl(Of Label)(Frm, "ConRng").Text
                     StaTxt = Ctl(Of Label)(Frm, "StaRng").Text
+                    StyNms = Ctl(Of ComboBox)(Frm, "StyLst").Items.Cast(Of String).ToArray
                     Ctl(Of ComboBox)(Frm, "StyLst").Text = "LinkTests"
                     SclTxt = Ctl(Of TextBox)(Frm, "SclFac").Text
                     Press(Frm, "InsPik")
@@ -122,6 +132,9 @@ Public Class LinkTests
         Assert.Equal("(3) Rows x (2) Columns", SizTxt)
         Assert.StartsWith("BELSARO_", RngTxt)
         Assert.Equal("Range Will Be Created !!!", StaTxt)
+        ' The styles of the plug-in's Data folder and of the drawing's folder.
+        Assert.Contains("!defaults", StyNms)
+        Assert.Contains("LinkTests", StyNms)
         Assert.Equal("0.50", SclTxt)
         Using Trn = ActiveDb.TransactionManager.StartTransaction
             Dim BlkRef = Assert.Single(Inserts(Trn))
@@ -143,8 +156,8 @@ Public Class LinkTests
 
     <Fact>
     Public Sub CreateRefusesAPictureAndReusesTheRangeName()
-        OpenDrawing("LinkTests-named.dwg")
-        Dim BokPth = MakeBook("LinkTests-named.xlsx", "A1", "Part", "B1", "Qty", "A2", "Bolt", "B2", 4)
+        OpenDrawing(Mine("LinkTests-named.dwg"))
+        Dim BokPth = MakeBook(Mine("LinkTests-named.xlsx"), "A1", "Part", "B1", "Qty", "A2", "Bolt", "B2", 4)
         Using Bok As New XLWorkbook(BokPth), ImgStr As New MemoryStream, ImgBmp As New Drawing.Bitmap(8, 8)
             Bok.DefinedNames.Add("Parts", "Sheet1!$A$1:$B$2")
             ImgBmp.Save(ImgStr, Drawing.Imaging.ImageFormat.Png)
@@ -190,9 +203,9 @@ Public Class LinkTests
 
     <Fact>
     Public Sub UpdateRedrawsThePickedLinkOnly()
-        Dim BokPth = PartsBook("LinkTests-upd.xlsx", "BELSARO_UpdA", "Sheet1!$A$1:$B$2", "BELSARO_UpdB", "Sheet1!$D$1:$D$2")
+        Dim BokPth = PartsBook(Mine("LinkTests-upd.xlsx"), "BELSARO_UpdA", "Sheet1!$A$1:$B$2", "BELSARO_UpdB", "Sheet1!$D$1:$D$2")
         Dim OldTim = File.GetLastWriteTime(BokPth).AddDays(-1).ToString
-        OpenLinked("LinkTests-upd.dwg", "A1", BokPth, "BELSARO_UpdA", OldTim, "A2", BokPth, "BELSARO_UpdB", OldTim)
+        OpenLinked(Mine("LinkTests-upd.dwg"), "A1", BokPth, "BELSARO_UpdA", OldTim, "A2", BokPth, "BELSARO_UpdB", OldTim)
         ExcelOn()
         Dim LogTxt = RunCommand("XLUPDATE", "A1")
         Assert.Contains("DS> Processing Range (BELSARO_UpdA) ... Done.", LogTxt)
@@ -208,11 +221,13 @@ Public Class LinkTests
 
     <Fact>
     Public Sub UpdateAllRedrawsChangedLinksSkipsUnchangedAndMissing()
-        Dim BokPth = PartsBook("LinkTests-all.xlsx", "BELSARO_AllA", "Sheet1!$A$1:$B$2", "BELSARO_AllB", "Sheet1!$D$1:$D$2")
+        Dim BokPth = PartsBook(Mine("LinkTests-all.xlsx"), "BELSARO_AllA", "Sheet1!$A$1:$B$2", "BELSARO_AllB", "Sheet1!$D$1:$D$2")
         Dim BokTim = File.GetLastWriteTime(BokPth).ToString
         Dim OldTim = File.GetLastWriteTime(BokPth).AddDays(-1).ToString
-        Dim MisPth = Path.Combine(WorkDir, "LinkTests-missing.xlsx")
-        OpenLinked("LinkTests-all.dwg", "B1", BokPth, "BELSARO_AllA", OldTim, "B2", BokPth, "BELSARO_AllB", BokTim, "B3", MisPth, "BELSARO_AllC", OldTim)
+        Dim MisPth = Path.Combine(WorkDir, Mine("LinkTests-missing.xlsx"))
+        OpenLinked(Mine("LinkTests-all.dwg"), "B1", BokPth, "BELSARO_AllA", OldTim, "B2", BokPth, "BELSARO_AllB", BokTim, "B3", MisPth, "BELSARO_AllC", OldTim)
+        ' A link is stale once its workbook is a minute newer (DelTim 0).
+        My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AlreMex\BELSARO\Defaults", "DelTim", "0")
         ExcelOn()
         Dim LogTxt = RunCommand("XLUPDATEALL")
         Assert.Contains("DS> Link [BELSARO_AllB] Appears Unchanged, Skipped.", LogTxt)
@@ -229,14 +244,14 @@ Public Class LinkTests
 
     <Fact>
     Public Sub PropertiesShowAndChangeThePickedLink()
-        Dim BokOne = PartsBook("LinkTests-prp1.xlsx", "BELSARO_PrpA", "Sheet1!$A$1:$B$2")
-        Dim BokTwo = PartsBook("LinkTests-prp2.xlsx", "BELSARO_PrpB", "Sheet1!$D$1:$D$2")
+        Dim BokOne = PartsBook(Mine("LinkTests-prp1.xlsx"), "BELSARO_PrpA", "Sheet1!$A$1:$B$2")
+        Dim BokTwo = PartsBook(Mine("LinkTests-prp2.xlsx"), "BELSARO_PrpB", "Sheet1!$D$1:$D$2")
         Dim OldTim = File.GetLastWriteTime(BokOne).AddDays(-1).ToString
-        OpenLinked("LinkTests-prp.dwg", "C1", BokOne, "BELSARO_PrpA", OldTim)
+        OpenLinked(Mine("LinkTests-prp.dwg"), "C1", BokOne, "BELSARO_PrpA", OldTim)
         ' A style beside the drawing that puts the texts on a layer of its own.
         Dim StyLns = File.ReadAllLines(Path.Combine(Host.Folder, "Data", "!defaults.XSF"))
         StyLns(Array.IndexOf(StyLns, "TextLayer") + 1) = "LinkTests-Prp"
-        File.WriteAllLines(Path.Combine(WorkDir, "LinkTests-Prp.XSF"), StyLns)
+        File.WriteAllLines(Path.Combine(WorkDir, Mine("LinkTests-Prp.XSF")), StyLns)
         ExcelOn()
         Dim Shown As String() = Nothing
         Using DlgDrv As New Dialogs
@@ -245,7 +260,7 @@ Public Class LinkTests
                     Shown = {Ctl(Of TextBox)(Frm, "FilAct").Text, Ctl(Of TextBox)(Frm, "FilLnk").Text, Ctl(Of TextBox)(Frm, "LnkNam").Text,
                              Ctl(Of ComboBox)(Frm, "StyLst").Text, Ctl(Of TextBox)(Frm, "SclFac").Text, Ctl(Of CheckBox)(Frm, "LnkLok").Checked.ToString,
                              Ctl(Of RadioButton)(Frm, "PthAbs").Checked.ToString}
-                    Ctl(Of TextBox)(Frm, "FilAct").Text = Path.Combine(WorkDir, "LinkTests-none.xlsx")
+                    Ctl(Of TextBox)(Frm, "FilAct").Text = Path.Combine(WorkDir, Mine("LinkTests-none.xlsx"))
                     Press(Frm, "Accept")
                     Ctl(Of TextBox)(Frm, "FilAct").Text = BokTwo
                     Ctl(Of RadioButton)(Frm, "PthRel").Checked = True
@@ -253,12 +268,7 @@ Public Class LinkTests
                     Ctl(Of ComboBox)(Frm, "StyLst").Text = "LinkTests-Prp"
                     Ctl(Of TextBox)(Frm, "SclFac").Text = "2"
                     Ctl(Of CheckBox)(Frm, "LnkLok").Checked = True
-                    Try
-                        Press(Frm, "Accept")
-                    Catch ex As Exception
-                        Console.WriteLine("EXC " & ex.ToString)
-                        Frm.Close()
-                    End Try
+                    Press(Frm, "Accept")
                 End Sub)
             RunCommand("XLPROPERTIES", "C1")
             Assert.Equal(0, DlgDrv.Pending)
@@ -267,13 +277,35 @@ Public Class LinkTests
         Assert.Equal({BokOne, BokOne, "BELSARO_PrpA", "!defaults", "1.000000", "False", "True"}, Shown)
         Using Trn = ActiveDb.TransactionManager.StartTransaction
             Dim LnkUpd = Linked(Trn, "C1")
-            Assert.Equal({"6.00", "LinkTests-prp2.xlsx", "1", "BELSARO_PrpB", File.GetLastWriteTime(BokTwo).ToString, "LinkTests-Prp", "2"}, LinkOf(LnkUpd.BlkRef))
+            Assert.Equal({"6.00", Path.Combine(".", "LinkTests-prp2.xlsx"), "1", "BELSARO_PrpB", File.GetLastWriteTime(BokTwo).ToString, "LinkTests-Prp", "2"}, LinkOf(LnkUpd.BlkRef))
             Assert.Equal({"Size", "M8"}, LnkUpd.Texts)
             Dim BlkRec As BlockTableRecord = Trn.GetObject(LnkUpd.BlkRef.BlockTableRecord, OpenMode.ForRead)
             Dim TxtEnt As MText = BlkRec.Cast(Of ObjectId).Select(Function(i) Trn.GetObject(i, OpenMode.ForRead)).OfType(Of MText).First
             Assert.Equal("LinkTests-Prp", TxtEnt.Layer)
             Assert.Equal(11 * 0.65 * 2, TxtEnt.TextHeight, 6)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaunchOpensTheWorkbookAtTheLinkedRange()
+        Dim BokPth = MakeBook(Mine("LinkTests-launch.xlsx"), "A1", "Cover")
+        Using Bok As New XLWorkbook(BokPth)
+            Bok.AddWorksheet("Parts List").Cell("B2").Value = "Bolt"
+            Bok.DefinedNames.Add("BELSARO_Lnch", "'Parts List'!$B$2:$C$4")
+            Bok.Save()
+        End Using
+        OpenLinked(Mine("LinkTests-launch.dwg"), "D1", BokPth, "BELSARO_Lnch", File.GetLastWriteTime(BokPth).ToString)
+        ExcelOn()
+        Dim LogTxt As String
+        Using MainWnd = MainWindow()
+            LogTxt = RunCommand("XLLAUNCH", "D1")
+        End Using
+        Assert.DoesNotContain("exception", LogTxt)
+        Dim XlsApp = CreateObject("Excel.Application")
+        Assert.True(XlsApp.Visible)
+        Assert.Equal(BokPth, XlsApp.ActiveWorkbook.FullName)
+        Assert.Equal("Parts List", XlsApp.ActiveSheet.Name)
+        Assert.Equal("$B$2:$C$4", XlsApp.Selection.Address)
     End Sub
 
 End Class

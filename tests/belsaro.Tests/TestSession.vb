@@ -150,9 +150,24 @@ Public Class Dialogs
             ' Run after the tick (a busy timer does not tick again) and taken off first: a step that
             ' opens another dialog lets the message boxes and the next steps run inside it.
             Dim Stp = Stps.Dequeue().Value
-            TopFrm.BeginInvoke(Stp, TopFrm)
+            TopFrm.BeginInvoke(New Action(Sub() RunStep(Stp, TopFrm)))
         End If
     End Sub
+
+    ''' <summary>
+    ''' A step that fails closes its dialog, so that the command ends; the failure is thrown when the
+    ''' test is done with the dialogs.
+    ''' </summary>
+    Private Sub RunStep(Stp As Action(Of Form), Frm As Form)
+        Try
+            Stp(Frm)
+        Catch ex As Exception
+            If StpErr Is Nothing Then StpErr = ex
+            Frm.Close()
+        End Try
+    End Sub
+
+    Private StpErr As Exception
 
     ''' <summary>The steps not reached.</summary>
     Public ReadOnly Property Pending As Integer
@@ -164,6 +179,7 @@ Public Class Dialogs
     Public Sub Dispose() Implements IDisposable.Dispose
         Tmr.Stop()
         Tmr.Dispose()
+        If StpErr IsNot Nothing Then Throw New InvalidOperationException("A dialog step failed", StpErr)
     End Sub
 
 End Class

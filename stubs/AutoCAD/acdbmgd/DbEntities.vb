@@ -183,10 +183,16 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             End Set
         End Property
 
-        Public ReadOnly Property Layer As String
+        ''' <summary>The layer's name; a name that the drawing's layer table lacks is refused.</summary>
+        Public Property Layer As String
             Get
                 Return If(EntLay.IsNull, "0", DirectCast(EntLay.Stb.Obj, SymbolTableRecord).Name)
             End Get
+            Set(value As String)
+                Dim LayTbl As LayerTable = OwnDbs().LayerTable
+                If Not LayTbl.Has(value) Then Throw New AcRx.Exception(AcRx.ErrorStatus.KeyNotFound)
+                LayerId = LayTbl(value)
+            End Set
         End Property
 
         Public Property LinetypeId As ObjectId
