@@ -40,6 +40,7 @@ Public Class SessionTests
             Assert.Throws(Of COMException)(Function() XlsApp.Workbooks.Count)
             Assert.False(OthPrc.HasExited)
             OthPrc.Kill()
+            OthPrc.WaitForExit()
         End Using
     End Sub
 

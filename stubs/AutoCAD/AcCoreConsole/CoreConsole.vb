@@ -15,7 +15,10 @@ Namespace AcadStandIn
             Dim AcdDom = AppDomain.CreateDomain("AcCoreConsole", Nothing, AppDomain.CurrentDomain.SetupInformation)
             AcdDom.SetData("Args", Args)
             AcdDom.DoCallBack(AddressOf RunSession)
-            Return CInt(AcdDom.GetData("ExitCode"))
+            Dim ExtCod = CInt(AcdDom.GetData("ExitCode"))
+            ' Unloading ends what the session started, such as a running Excel.
+            AppDomain.Unload(AcdDom)
+            Return ExtCod
         End Function
 
         Private Sub RunSession()

@@ -29,6 +29,8 @@ Namespace AcadStandIn
             Dim AcdDom = AppDomain.CreateDomain("AutoCAD", Nothing, AppDomain.CurrentDomain.SetupInformation)
             AcdDom.SetData("Args", Args)
             AcdDom.DoCallBack(AddressOf RunSession)
+            ' Unloading ends what the session started, such as a running Excel.
+            AppDomain.Unload(AcdDom)
         End Sub
 
         Private Shared Sub RunSession()
