@@ -271,6 +271,32 @@ Public Class ManagerTests
     End Sub
 
     <Fact>
+    Public Sub UpdateAtDrawingOpenUpdatesTheLinksOfXrefs()
+        Dim BokPth = LinkBook("ManagerTests-xref.xlsx", "Fresh")
+        Dim XrfPth = Path.Combine(WorkDir, "ManagerTests-xref-site.dwg")
+        File.WriteAllLines(XrfPth, {"AC1032"}.Concat(LinkLines("BELSARO_MGRO", BokPth, "0", New DateTime(2020, 1, 1).ToString, "0,0")))
+        OpenDrawing("ManagerTests-xref-host.dwg", "BLOCK name=SITE xref=" & Quoted(XrfPth), "ENDBLOCK", "INSERT block=SITE at=0,0")
+        ExcelOn()
+        Dim StaApp As New belsaro.AppStartup
+        Using New Dialogs
+            Assert.ThrowsAny(Of Exception)(Sub() StaApp.Initialize())
+        End Using
+        Try
+            For Each OffNam In {"UpdOpn", "AnnUpd", "PrpUpd"}
+                My.Computer.Registry.SetValue(RegDef, OffNam, "False")
+            Next
+            My.Computer.Registry.SetValue(RegDef, "UpdXrf", "True")
+            StaApp.DocCreated(Nothing, Nothing)
+            Assert.Contains("DS> BELSARO XREF Update Complete.", Host.Log)
+            Dim XrfTxt = File.ReadAllText(XrfPth)
+            Assert.Contains("Fresh", XrfTxt)
+            Assert.DoesNotContain("Stale", XrfTxt)
+        Finally
+            My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\AlreMex\BELSARO\Defaults", False)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub HelpOpensTheTopicAndEscapeCloses()
         OpenDrawing("ManagerTests-help.dwg")
         Dim RecFil = RecordLaunches()
