@@ -29,21 +29,6 @@ Public Class BlockTests
         "ATTRIB at=5,0 height=0.2 tag=MARK text=D2",
         "INSERT h=B3 block=WINDOW at=9,1"}
 
-    ''' <summary>
-    ''' Saves the workbook that the running Excel holds (the tools leave it open to the user) and
-    ''' returns its file.
-    ''' </summary>
-    Private Shared Function SaveExcel() As String
-        Dim XlsApp As Object = CreateObject("Excel.Application")
-        XlsApp.ActiveWorkbook.Save()
-        Return XlsApp.ActiveWorkbook.FullName
-    End Function
-
-    ''' <summary>The cells of a row from a column on, as displayed.</summary>
-    Private Shared Function RowText(Sht As IXLWorksheet, RowIdx As Integer, ColFst As Integer, ColCnt As Integer) As String()
-        Return Enumerable.Range(ColFst, ColCnt).Select(Function(ColIdx) Sht.Cell(RowIdx, ColIdx).GetFormattedString).ToArray
-    End Function
-
     ''' <summary>The inserts of the active drawing's model space, in drawing order.</summary>
     Private Shared Function ModelInserts(Trn As Transaction) As List(Of BlockReference)
         Dim MdlSpc As BlockTableRecord = Trn.GetObject(SymbolUtilityServices.GetBlockModelSpaceId(ActiveDb), OpenMode.ForRead)

@@ -18,18 +18,6 @@ Public Class LayerTests
         "LAYER name=Trees color=30,140,60 frozen=1",
         "LAYER name=Site|Grid color=3"}
 
-    ''' <summary>Saves the running Excel's active workbook to its file and returns the file.</summary>
-    Private Shared Function SaveExcel() As String
-        Dim XlsApp As Object = CreateObject("Excel.Application")
-        XlsApp.ActiveWorkbook.Save()
-        Return XlsApp.ActiveWorkbook.FullName
-    End Function
-
-    ''' <summary>The cells of a row from a column on, as displayed.</summary>
-    Private Shared Function RowText(Sht As IXLWorksheet, RowIdx As Integer, ColFst As Integer, ColCnt As Integer) As String()
-        Return Enumerable.Range(ColFst, ColCnt).Select(Function(ColIdx) Sht.Cell(RowIdx, ColIdx).GetFormattedString).ToArray
-    End Function
-
     <Fact>
     Public Sub LayerReportWritesLayersAndImagesToTheSelection()
         OpenDrawing("LayerTests-report.dwg", LayDwg)

@@ -66,6 +66,21 @@ Public Module TestSession
     End Function
 
     ''' <summary>
+    ''' Saves the workbook that the running Excel holds (the tools leave it open to the user) and
+    ''' returns its file.
+    ''' </summary>
+    Public Function SaveExcel() As String
+        Dim XlsApp As Object = CreateObject("Excel.Application")
+        XlsApp.ActiveWorkbook.Save()
+        Return XlsApp.ActiveWorkbook.FullName
+    End Function
+
+    ''' <summary>The cells of a row from a column on, as displayed.</summary>
+    Public Function RowText(Sht As IXLWorksheet, RowIdx As Integer, ColFst As Integer, ColCnt As Integer) As String()
+        Return Enumerable.Range(ColFst, ColCnt).Select(Function(ColIdx) Sht.Cell(RowIdx, ColIdx).GetFormattedString).ToArray
+    End Function
+
+    ''' <summary>
     ''' Ends any running Excel, so that the next one starts as the user left it: on the workbook and
     ''' selection given (or on nothing).
     ''' </summary>
