@@ -92,6 +92,11 @@ Public Module TestSession
             Catch
             End Try
         Next
+        ' Gone from the process list too, so that the next Excel starts a session of its own.
+        Dim EndTim = Now.AddSeconds(5)
+        Do While Process.GetProcessesByName("EXCEL").Length > 0 AndAlso Now < EndTim
+            Threading.Thread.Sleep(50)
+        Loop
         Environment.SetEnvironmentVariable("XLSTANDIN_WORKBOOK", BokPth)
         Environment.SetEnvironmentVariable("XLSTANDIN_SELECTION", Selection)
     End Sub
