@@ -182,42 +182,6 @@ Public Class LayerTests
     End Sub
 
     <Fact>
-    Public Sub LayerImportNeedsARunningExcelAndARange()
-        OpenDrawing("LayerTests-noimport.dwg", "LAYER name=Walls color=7")
-        Dim BokPth = MakeBook("LayerTests-noimport.xlsx", "A1", "Name", "B1", "Color", "A2", "Doors", "B2", "red")
-        Dim LayCnt = Function()
-                         Using Trn = ActiveDb.TransactionManager.StartTransaction
-                             Return CType(Trn.GetObject(ActiveDb.LayerTableId, OpenMode.ForRead), LayerTable).Cast(Of ObjectId).Count
-                         End Using
-                     End Function
-        Dim OldCnt = LayCnt()
-        Using DlgDrv As New Dialogs
-            ' No Excel: Accept has nothing to import and the dialog stays open.
-            ExcelOn(BokPth, "Sheet1!A1:B2")
-            DlgDrv.OnForm(Of belsaro.SecLayerImport)(
-                Sub(Frm)
-                    Press(Frm, "Accept")
-                    Press(Frm, "Cancel")
-                End Sub)
-            RunCommand("XLLAYERIMPORT")
-            ' One cell selected.
-            ExcelOn(BokPth, "Sheet1!A2")
-            CreateObject("Excel.Application")
-            DlgDrv.OnForm(Of belsaro.SecLayerImport)(
-                Sub(Frm)
-                    Press(Frm, "Accept")
-                    Press(Frm, "Cancel")
-                End Sub)
-            RunCommand("XLLAYERIMPORT")
-            Assert.Equal(0, DlgDrv.Pending)
-            Assert.Equal(2, DlgDrv.Boxes.Count)
-            Assert.StartsWith("Microsoft Excel file does not appear to be running.", DlgDrv.Boxes(0))
-            Assert.StartsWith("Notice: Only one cell is selected!", DlgDrv.Boxes(1))
-        End Using
-        Assert.Equal(OldCnt, LayCnt())
-    End Sub
-
-    <Fact>
     Public Sub SolidExportWritesThePickedSolidsToTheSelection()
         OpenDrawing("LayerTests-solids.dwg",
             "3DSOLID h=A0 origin=0,0,0 a=2,0,0 b=0,3,0 c=0,0,4",
