@@ -248,10 +248,7 @@ Public Class ManagerTests
         OpenDrawing("ManagerTests-open.dwg", LinkLines("BELSARO_MGRO", BokPth, "0", OldDat, "0,0"))
         ExcelOn()
         ' The update runs behind the licence: Initialize stops at the check, then a drawing opens.
-        Dim StaApp As New belsaro.AppStartup
-        Using New Dialogs
-            Assert.ThrowsAny(Of Exception)(Sub() StaApp.Initialize())
-        End Using
+        Dim StaApp = RefusedStartup()
         Try
             For Each OffNam In {"UpdXrf", "AnnUpd", "PrpUpd"}
                 My.Computer.Registry.SetValue(RegDef, OffNam, "False")
@@ -277,10 +274,7 @@ Public Class ManagerTests
         File.WriteAllLines(XrfPth, {"AC1032"}.Concat(LinkLines("BELSARO_MGRO", BokPth, "0", New DateTime(2020, 1, 1).ToString, "0,0")))
         OpenDrawing("ManagerTests-xref-host.dwg", "BLOCK name=SITE xref=" & Quoted(XrfPth), "ENDBLOCK", "INSERT block=SITE at=0,0")
         ExcelOn()
-        Dim StaApp As New belsaro.AppStartup
-        Using New Dialogs
-            Assert.ThrowsAny(Of Exception)(Sub() StaApp.Initialize())
-        End Using
+        Dim StaApp = RefusedStartup()
         Try
             For Each OffNam In {"UpdOpn", "AnnUpd", "PrpUpd"}
                 My.Computer.Registry.SetValue(RegDef, OffNam, "False")

@@ -22,10 +22,7 @@ Public Class StartTests
     Public Sub HookupRegistersAutoloadMenuAndBanner()
         OpenDrawing("hookup.dwg")
         ' The hookup runs behind the licence: Initialize stops at the check, then it is called.
-        Dim StaApp As New belsaro.AppStartup
-        Using New Dialogs
-            Assert.ThrowsAny(Of Exception)(Sub() StaApp.Initialize())
-        End Using
+        Dim StaApp = RefusedStartup()
         StaApp.DelayedHookup()
         Dim RegKey = "HKEY_CURRENT_USER\" & Autodesk.AutoCAD.DatabaseServices.HostApplicationServices.Current.MachineRegistryProductRootKey & "\Applications\BELSARO"
         Assert.Equal(Path.Combine(Host.Folder, "belsaro.dll"), My.Computer.Registry.GetValue(RegKey, "LOADER", Nothing))

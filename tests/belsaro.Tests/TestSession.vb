@@ -101,6 +101,18 @@ Public Module TestSession
         Environment.SetEnvironmentVariable("XLSTANDIN_SELECTION", Selection)
     End Sub
 
+    ''' <summary>
+    ''' An AppStartup whose Initialize the licence has refused (its box answered): what runs behind
+    ''' the licence is then called on it.
+    ''' </summary>
+    Public Function RefusedStartup() As belsaro.AppStartup
+        Dim StaApp As New belsaro.AppStartup
+        Using New Dialogs
+            Xunit.Assert.ThrowsAny(Of Exception)(Sub() StaApp.Initialize())
+        End Using
+        Return StaApp
+    End Function
+
     ''' <summary>Runs a command line with the answers to its prompts; returns what it wrote.</summary>
     Public Function RunCommand(CmdLin As String, ParamArray Answers As String()) As String
         Start()
