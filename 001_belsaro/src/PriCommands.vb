@@ -6,7 +6,8 @@ Imports Autodesk.AutoCAD.Runtime
 ''' <summary>
 ''' The commands of the plug-in, one a job. Each creates its dialog and hands it to the host, or
 ''' calls its routine. Dialogs that hide themselves for picks and stay open until closed run
-''' modeless; every other dialog runs modal and is disposed when it closes.
+''' modeless; every other dialog runs modal, puts itself aside for its picks and is disposed when
+''' it closes.
 ''' </summary>
 Public Class PriCommands
 
@@ -26,7 +27,9 @@ Public Class PriCommands
 
     <CommandMethod("XLCREATE")>
     Public Sub XLCREATE()
-        Application.ShowModelessDialog(New PriCreateNew)
+        Using PrcFrm As New PriCreateNew
+            Application.ShowModalDialog(PrcFrm)
+        End Using
     End Sub
 
     <CommandMethod("XLUPDATE")>

@@ -21,18 +21,6 @@ Public Class LinkTests
         Return Path.Combine("LinkTests", FilNam)
     End Function
 
-    ''' <summary>Pumps the dialogs' messages until no form of type T is open (a modeless dialog).</summary>
-    Private Shared Sub WaitClosed(Of T As Form)()
-        Dim EndTim = Date.Now.AddSeconds(60)
-        Do While Application.OpenForms.OfType(Of T).Any AndAlso Date.Now < EndTim
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        For Each Frm In Application.OpenForms.OfType(Of T).ToList
-            Frm.Close()
-        Next
-    End Sub
-
     ''' <summary>
     ''' A window titled as acad.exe's main window is, which the code brings back in front with
     ''' AppActivate(Caption) (Mono's AppActivate looks among the process's own forms).
@@ -124,7 +112,6 @@ Public Class LinkTests
                     Press(Frm, "Accept")
                 End Sub)
             RunCommand("XLCREATE", "10,20")
-            WaitClosed(Of belsaro.PriCreateNew)()
             Assert.Equal(0, DlgDrv.Pending)
             Assert.Empty(DlgDrv.Boxes)
         End Using
@@ -180,10 +167,13 @@ Public Class LinkTests
                     RngTxt = Ctl(Of Label)(Frm, "ConRng").Text
                     StaTxt = Ctl(Of Label)(Frm, "StaRng").Text
                     SavChk = Ctl(Of CheckBox)(Frm, "ConSav").Checked
+                    ' The dialog stays open after Start, and Exit closes it.
+                    Ctl(Of CheckBox)(Frm, "ClsDia").Checked = False
                     Press(Frm, "Accept")
+                    Press(Frm, "Cancel")
                 End Sub)
             RunCommand("XLCREATE")
-            WaitClosed(Of belsaro.PriCreateNew)()
+            Assert.Empty(Application.OpenForms.OfType(Of belsaro.PriCreateNew))
             Assert.Equal(0, DlgDrv.Pending)
             Assert.Equal({"Invalid Selection!" & vbCrLf & "(Selection must be a range of cells)"}, DlgDrv.Boxes)
         End Using
