@@ -4,6 +4,8 @@ Public Class PriProperties
     Dim UseSty As String = ""
     Private Sub Accept_Click(sender As System.Object, e As System.EventArgs) Handles Accept.Click
         If System.IO.File.Exists(FilAct.Text) Then
+            ' The stored path follows the file typed last.
+            PthTypChanged(sender, e)
             Dim DocDBs As Database
             DocDBs = ActDbs()
             Using Trn As Transaction = DocDBs.TransactionManager.StartTransaction

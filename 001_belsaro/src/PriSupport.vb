@@ -521,7 +521,7 @@ Module PriSupport
                                             Else
                                                 EchoString(ActEdt, "DS> Link [" & xLnkVal.LnkNam & "] Appears Unchanged, Skipped.", True)
                                             End If
-                                        Catch ex As Exception
+                                        Catch ex As System.Exception
                                             EchoString(ActEdt, "DS> *** System Settings Date Format (MM/DD -vs- DD/MM) Error ***", True)
                                         End Try
                                     End If

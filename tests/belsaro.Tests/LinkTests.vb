@@ -215,13 +215,16 @@ Public Class LinkTests
         Dim BokTim = File.GetLastWriteTime(BokPth).ToString
         Dim OldTim = File.GetLastWriteTime(BokPth).AddDays(-1).ToString
         Dim MisPth = Path.Combine(WorkDir, Mine("LinkTests-missing.xlsx"))
-        OpenLinked(Mine("LinkTests-all.dwg"), "B1", BokPth, "BELSARO_AllA", OldTim, "B2", BokPth, "BELSARO_AllB", BokTim, "B3", MisPth, "BELSARO_AllC", OldTim)
+        ' B4's stored time is written day first, which this culture's dates don't read.
+        OpenLinked(Mine("LinkTests-all.dwg"), "B1", BokPth, "BELSARO_AllA", OldTim, "B2", BokPth, "BELSARO_AllB", BokTim, "B3", MisPth, "BELSARO_AllC", OldTim,
+                   "B4", BokPth, "BELSARO_AllD", "25/12/2026 04:00:00")
         ' A link is stale once its workbook is a minute newer (DelTim 0).
         My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\AlreMex\BELSARO\Defaults", "DelTim", "0")
         ExcelOn()
         Dim LogTxt = RunCommand("XLUPDATEALL")
         Assert.Contains("DS> Link [BELSARO_AllB] Appears Unchanged, Skipped.", LogTxt)
         Assert.Contains("DS> File [" & MisPth & "] Not Found !!!", LogTxt)
+        Assert.Contains("DS> *** System Settings Date Format (MM/DD -vs- DD/MM) Error ***", LogTxt)
         Assert.Contains("DS> BELSARO Update Complete", LogTxt)
         Using Trn = ActiveDb.TransactionManager.StartTransaction
             Dim LnkUpd = Linked(Trn, "B1")
@@ -229,6 +232,7 @@ Public Class LinkTests
             Assert.Equal(BokTim, LinkOf(LnkUpd.BlkRef)(4))
             Assert.Equal({"Old"}, Linked(Trn, "B2").Texts)
             Assert.Equal({"Old"}, Linked(Trn, "B3").Texts)
+            Assert.Equal("25/12/2026 04:00:00", LinkOf(Linked(Trn, "B4").BlkRef)(4))
         End Using
     End Sub
 
@@ -252,8 +256,9 @@ Public Class LinkTests
                              Ctl(Of RadioButton)(Frm, "PthAbs").Checked.ToString}
                     Ctl(Of TextBox)(Frm, "FilAct").Text = Path.Combine(WorkDir, Mine("LinkTests-none.xlsx"))
                     Press(Frm, "Accept")
-                    Ctl(Of TextBox)(Frm, "FilAct").Text = BokTwo
+                    ' The path type first, then the file typed over the old one.
                     Ctl(Of RadioButton)(Frm, "PthRel").Checked = True
+                    Ctl(Of TextBox)(Frm, "FilAct").Text = BokTwo
                     Ctl(Of TextBox)(Frm, "LnkNam").Text = "BELSARO_PrpB"
                     Ctl(Of ComboBox)(Frm, "StyLst").Text = "LinkTests-Prp"
                     Ctl(Of TextBox)(Frm, "SclFac").Text = "2"
