@@ -50,9 +50,7 @@ Public Class SecBlokPlace
                 ' Rotation is typed in degrees; 90 becomes about 1.5708 radians.
                 Dim TxtRot As Double = ToRadians(ToDouble(BlkRot.Text))
                 Dim TxtLay As String = BlkLay.Text
-                ' The color stays 0 unless BlkCol names a column in brackets; the typed color text
-                ' is not read.
-                Dim TxtCol As Integer = 0
+                Dim TxtCol As Integer = String2Index(BlkCol.Text)
 
                 ' A leading "[" marks a column reference, matched against the bracketed header
                 ' text. If no header matches, the typed default stays in use.
