@@ -86,6 +86,7 @@ Public Class SecBlokScan
                                                     XLwbkSheetNames.Add(WshName)
                                                 Else
                                                     WbkSht = XLapp.ActiveWorkbook.WorkSheets(WshName)
+                                                    WbkSht.Activate()
                                                 End If
                                                 Dim XLrowcounter As Integer = XLapp.Selection.Row
                                                 ' The handle goes in as its decimal value, and the

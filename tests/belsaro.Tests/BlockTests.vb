@@ -169,6 +169,19 @@ Public Class BlockTests
                 Assert.Equal(3, .ColorIndex)
             End With
         End Using
+        ' Without a colour column, the typed colour is every row's.
+        Using DlgDrv As New Dialogs
+            OnPlaceRead(DlgDrv,
+                Sub(Frm)
+                    Ctl(Of ComboBox)(Frm, "BlkNam").Text = "[BLOCK]"
+                    Ctl(Of ComboBox)(Frm, "BlkCol").Text = "5"
+                    Press(Frm, "Accept")
+                End Sub)
+            RunCommand("XLBLOCKPLACE")
+        End Using
+        Using Trn = ActiveDb.TransactionManager.StartTransaction
+            Assert.Equal({5, 5}, ModelInserts(Trn).Skip(2).Select(Function(InsRef) InsRef.ColorIndex))
+        End Using
     End Sub
 
     <Fact>
@@ -194,8 +207,9 @@ Public Class BlockTests
 
     <Fact>
     Public Sub BlockScanWritesTheInsertsOfEachDrawingToASheetPerBlock()
-        Dim FstDwg = OpenDrawing("BlockTests-scan1.dwg", BlkDwg.Take(13).ToArray)
-        Dim SndDwg = OpenDrawing("BlockTests-scan2.dwg", BlkDwg)
+        ' The second drawing comes back to the sheet DOOR after the first left WINDOW active.
+        Dim FstDwg = OpenDrawing("BlockTests-scan1.dwg", BlkDwg)
+        Dim SndDwg = OpenDrawing("BlockTests-scan2.dwg", BlkDwg.Take(13).ToArray)
         OpenDrawing("BlockTests-scan.dwg")
         ExcelOn(MakeBook("BlockTests-scan.xlsx"))
         Using DlgDrv As New Dialogs
@@ -221,7 +235,7 @@ Public Class BlockTests
             Assert.Equal("", Door.Cell(6, 1).GetFormattedString)
             Dim Window = Bok.Worksheet("WINDOW")
             Assert.Equal({"Handle", "Block Name", "X-Value", "Y-Value", "Z-Value", "*DWGNAME*", "*DWGPATH*"}, RowText(Window, 1, 1, 7))
-            Assert.Equal({"179", "WINDOW", "9", "1", "0", "BlockTests-scan2.dwg", WorkDir}, RowText(Window, 2, 1, 7))
+            Assert.Equal({"179", "WINDOW", "9", "1", "0", "BlockTests-scan1.dwg", WorkDir}, RowText(Window, 2, 1, 7))
             Assert.Equal("", Window.Cell(3, 1).GetFormattedString)
         End Using
     End Sub
