@@ -49,7 +49,7 @@ Public Module SecLayReportCmd
                         Dim theNewRow As DataRow = theDataTable.Rows.Add()
                         theNewRow(0) = theLayerTableRecord.IsUsed
                         theNewRow(1) = theLayerTableRecord.Name
-                        theNewRow(2) = theLayerTableRecord.IsOff
+                        theNewRow(2) = Not theLayerTableRecord.IsOff
                         theNewRow(3) = theLayerTableRecord.IsFrozen
                         theNewRow(4) = theLayerTableRecord.IsLocked
                         theNewRow(5) = theLayerTableRecord.Color.ToString

@@ -128,9 +128,9 @@ Public Class LayerTests
         Using Bok As New XLWorkbook(XlsPth)
             Dim Sht = Bok.Worksheet("Layers")
             Assert.Equal({"Status", "Name", "On", "Freeze", "Lock", "Color", "Linetype", "Lineweight", "Transparency", "PlotStyle", "Plot", "NewVP", "Description"}, RowText(Sht, 1, 1, 13))
-            Assert.Equal({"TRUE", "0", "FALSE", "FALSE", "FALSE", "7", "Continuous", "Default", "0", "Normal", "TRUE", "False", ""}, RowText(Sht, 2, 1, 13))
+            Assert.Equal({"TRUE", "0", "TRUE", "FALSE", "FALSE", "7", "Continuous", "Default", "0", "Normal", "TRUE", "False", ""}, RowText(Sht, 2, 1, 13))
             Assert.Equal("Site|Grid", Sht.Cell(3, 2).GetFormattedString)
-            Assert.Equal({"TRUE", "Walls", "TRUE", "FALSE", "TRUE", "1", "DASHED", "0.50 mm", "50", "Normal", "FALSE", "False", "Outer walls"}, RowText(Sht, 5, 1, 13))
+            Assert.Equal({"TRUE", "Walls", "FALSE", "FALSE", "TRUE", "1", "DASHED", "0.50 mm", "50", "Normal", "FALSE", "False", "Outer walls"}, RowText(Sht, 5, 1, 13))
         End Using
     End Sub
 
