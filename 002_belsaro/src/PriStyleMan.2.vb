@@ -237,10 +237,10 @@ Partial Public Class PriStyleMan
                     settings("DrawLinObj") = "2"
                 End If
                 If SettingsWrite(cfgfile, settings) = True Then
-                    If Not StyLst.Items.Contains(stnam) Then StyLst.Items.Add(stnam)
-                    ' IsInit is True only while the list text is set here and is cleared straight
-                    ' after.
+                    ' IsInit is True only while the name is added and the list text is set here,
+                    ' and is cleared straight after.
                     IsInit = True
+                    If Not StyLst.Items.Contains(stnam) Then StyLst.Items.Add(stnam)
                     StyLst.Text = stnam
                     IsInit = False
                 End If

@@ -157,7 +157,7 @@ Public Class ManagerTests
         OpenDrawing("ManagerTests-styles.dwg")
         Dim StyNam = "ManagerTests-Style"
         Dim StyFil = Path.Combine(Host.Folder, "Data", StyNam & ".XSF")
-        Dim NewTxt = "", ChgTxt = "", RedScl = "", RedWrp = False, LstAft As New List(Of String)
+        Dim NewTxt = "", SavScl = "", ChgTxt = "", RedScl = "", RedWrp = False, LstAft As New List(Of String)
         Using DlgDrv As New Dialogs
             DlgDrv.OnForm(Of belsaro.PriStyleMan)(
                 Sub(Frm)
@@ -167,6 +167,8 @@ Public Class ManagerTests
                     AnswerInput(StyNam)
                     Press(Frm, "StySav")
                     If File.Exists(StyFil) Then NewTxt = File.ReadAllText(StyFil)
+                    ' The dialog still shows what was saved.
+                    SavScl = Ctl(Of TextBox)(Frm, "FntScale").Text
                     ' Change and save again under the same name.
                     Ctl(Of TextBox)(Frm, "FntScale").Text = "0.90"
                     Ctl(Of CheckBox)(Frm, "WrapCols").Checked = True
@@ -195,6 +197,7 @@ Public Class ManagerTests
             Assert.Equal({"Cannot Delete Default Style"}, DlgDrv.Boxes)
         End Using
         Assert.Contains(String.Join(vbLf, "FntScale", "0.80", ""), NewTxt)
+        Assert.Equal("0.80", SavScl)
         Assert.Contains(String.Join(vbLf, "FntScale", "0.90", ""), ChgTxt)
         Assert.Contains(String.Join(vbLf, "WrapCols", "True", ""), ChgTxt)
         Assert.Contains(String.Join(vbLf, "WrapDist", "12.5000", ""), ChgTxt)
