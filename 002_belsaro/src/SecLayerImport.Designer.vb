@@ -689,6 +689,7 @@ Partial Class SecLayerImport
         FrmLyo.Controls.Add(BtnLyo, 0, 2)
         FrmLyo.Controls.Add(SprFrm, 0, 0)
         FrmLyo.Controls.Add(PrmFrm, 0, 1)
+        FrmLyo.AutoSize = True
         FrmLyo.Dock = System.Windows.Forms.DockStyle.Fill
         FrmLyo.Location = New System.Drawing.Point(0, 0)
         FrmLyo.Name = "FrmLyo"

@@ -887,6 +887,7 @@ Partial Class SecPropLinkMgr
         Me.FrmLyo.Controls.Add(Me.BtnLyo, 0, 2)
         Me.FrmLyo.Controls.Add(Me.SprFrm, 0, 0)
         Me.FrmLyo.Controls.Add(Me.InsertParms, 0, 1)
+        Me.FrmLyo.AutoSize = True
         Me.FrmLyo.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FrmLyo.Location = New System.Drawing.Point(0, 0)
         Me.FrmLyo.Name = "FrmLyo"
