@@ -6,6 +6,10 @@
 ' of the temp folder, reading a pipe from this process. It ends when Quit is called, when someone
 ' kills it (Process.GetProcessesByName("EXCEL") finds it), or with this process (which ends it, or
 ' if killed, closes the pipe); the session ends with it, and the next Application starts a new one.
+' With XLSTANDIN_SAVE=1 the session's end saves each workbook changed since it was opened or saved
+' (its cells, names, sheets, or only its active sheet or selection), as a user saves before closing
+' Excel: to its own file, a new one as BookN.xlsx beside XLSTANDIN_WORKBOOK (else in the current
+' folder); without it nothing is saved.
 '
 ' The workbook a user has open before a command runs is given by environment variables, read when a
 ' session starts:
@@ -77,13 +81,19 @@ Friend Class Session
             If Not String.IsNullOrEmpty(SelAdr) Then WrkBok.Locate(SelAdr).Select()
             Dim ActAdr As String = Environment.GetEnvironmentVariable("XLSTANDIN_ACTIVECELL")
             If Not String.IsNullOrEmpty(ActAdr) Then WrkBok.Locate(ActAdr).Activate()
+            WrkBok.SelMov = False
         End If
         ExlPrc = StartProcess()
+        ' The process ended by someone ends the session at once.
+        ExlPrc.EnableRaisingEvents = True
+        AddHandler ExlPrc.Exited, Sub() Finish()
     End Sub
 
     ''' <summary>
     ''' Starts cat under the name EXCEL with its input on a pipe from this process, so that it runs
     ''' until it is killed or this process ends. The copy is made once and shared by all processes.
+    ''' It returns once the process is listed under its name (a started process runs the program a
+    ''' moment later), at most after two seconds.
     ''' </summary>
     Private Shared Function StartProcess() As Process
         Dim ExeNam As String = Path.Combine(Path.GetTempPath, "xlstandin", "EXCEL")
@@ -98,24 +108,51 @@ Friend Class Session
                 File.Delete(TmpNam)
             End Try
         End If
-        Return Process.Start(New ProcessStartInfo(ExeNam) With {.UseShellExecute = False, .RedirectStandardInput = True})
+        Dim NewPrc As Process = Process.Start(New ProcessStartInfo(ExeNam) With {.UseShellExecute = False, .RedirectStandardInput = True})
+        Dim EndTim As Date = Date.Now.AddSeconds(2)
+        Do Until NewPrc.HasExited OrElse Date.Now > EndTim OrElse Process.GetProcessesByName("EXCEL").Any(Function(LstPrc) LstPrc.Id = NewPrc.Id)
+            Threading.Thread.Sleep(10)
+        Loop
+        Return NewPrc
     End Function
 
     ''' <summary>
-    ''' Ends the session: the workbooks close unsaved and the EXCEL process is ended.
+    ''' Ends the session, once: the workbooks close, saved first with XLSTANDIN_SAVE=1 (see the top
+    ''' of the file), else unsaved, and the EXCEL process is ended.
     ''' </summary>
     Friend Sub Finish()
-        Ended = True
+        SyncLock SesLck
+            If Ended Then Return
+            Ended = True
+            If Environment.GetEnvironmentVariable("XLSTANDIN_SAVE") = "1" Then SaveAll()
+            For Each WrkBok As Workbook In Books
+                WrkBok.XlsBok.Dispose()
+            Next
+            Books.Clear()
+            AddIns.Clear()
+            ActBook = Nothing
+            If Not ExlPrc.HasExited Then
+                ExlPrc.Kill()
+                ExlPrc.WaitForExit(2000)
+            End If
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Saves each changed workbook with its active sheet and selections; one that fails is told on
+    ''' the error output and the others are still saved.
+    ''' </summary>
+    Private Sub SaveAll()
+        Dim EnvBok As String = Environment.GetEnvironmentVariable("XLSTANDIN_WORKBOOK")
+        Dim BokDir As String = If(String.IsNullOrEmpty(EnvBok), Directory.GetCurrentDirectory, Path.GetDirectoryName(Path.GetFullPath(EnvBok)))
         For Each WrkBok As Workbook In Books
-            WrkBok.XlsBok.Dispose()
+            If WrkBok.RdoOnl OrElse (WrkBok.Saved AndAlso Not WrkBok.SelMov) Then Continue For
+            Try
+                WrkBok.SaveAs(If(WrkBok.Path = "", Path.Combine(BokDir, WrkBok.Name & ".xlsx"), WrkBok.FullName))
+            Catch ex As Exception
+                Console.Error.WriteLine("Excel: " & WrkBok.Name & " not saved: " & ex.Message)
+            End Try
         Next
-        Books.Clear()
-        AddIns.Clear()
-        ActBook = Nothing
-        If Not ExlPrc.HasExited Then
-            ExlPrc.Kill()
-            ExlPrc.WaitForExit(2000)
-        End If
     End Sub
 
 End Class

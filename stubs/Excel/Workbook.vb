@@ -84,6 +84,8 @@ Public Class Workbook
     Friend ReadOnly XlsBok As XLWorkbook
     Friend ActSht As Worksheet
     Friend RdoOnl As Boolean
+    ' The active sheet or a selection moved since the workbook was opened or saved.
+    Friend SelMov As Boolean
     Private FilNam As String
     Private ReadOnly ShtMap As New Dictionary(Of IXLWorksheet, Worksheet)
 
@@ -207,6 +209,7 @@ Public Class Workbook
         FilNam = IO.Path.GetFullPath(Filename)
         RdoOnl = False
         Saved = True
+        SelMov = False
     End Sub
 
     ''' <summary>

@@ -163,6 +163,7 @@ Public Class Worksheet
 
     Public Sub Activate()
         WrkBok.ActSht = Me
+        WrkBok.SelMov = True
         WrkBok.Activate()
     End Sub
 

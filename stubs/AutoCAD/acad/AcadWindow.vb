@@ -1,8 +1,10 @@
 ' Stand-in for AutoCAD's program acad.exe: a window titled like AutoCAD's main window, with the
 ' command line's history, one input line and a status bar. It has no drawing area.
 '   acad.exe [drawing] [/ld plugin.dll] [/s script]
-' opens the drawing (else a new one), NETLOADs the plug-in and runs the script. A typed line runs as
-' a command, or answers the prompt a command waits at (the window keeps pumping its messages).
+' opens the drawing (else a new one), NETLOADs the plug-in and runs the script; with XLSTANDIN_WORKBOOK
+' set, Excel (the stand-in's session) is started on that workbook before the script and the first
+' typed command, as a user has it open. A typed line runs as a command, or answers the prompt a
+' command or a dialog waits at (the window keeps pumping its messages).
 Imports System.Drawing
 Imports System.Windows.Forms
 
@@ -46,6 +48,8 @@ Namespace AcadStandIn
             Controls.Add(InpBox)
             Controls.Add(StaLbl)
             AddHandler StaTmr.Tick, Sub() StaLbl.Text = CStr(Host.Variables("MODEMACRO"))
+            ' Closed while a dialog's prompt waited: the window closes once the prompt has ended.
+            AddHandler StaTmr.Tick, Sub() If ClsAsk AndAlso Not Host.Busy AndAlso Not IsDisposed Then Close()
             AddHandler Host.Written, AddressOf ShowText
             AddHandler Host.CaptionChanged, Sub() Text = Host.Caption
             AddHandler InpBox.KeyDown, AddressOf InputKey
@@ -54,7 +58,7 @@ Namespace AcadStandIn
         End Sub
 
         ''' <summary>
-        ''' Once shown: the drawing, the plug-in and the script of the command line.
+        ''' Once shown: the drawing, the plug-in, the user's Excel and the script of the command line.
         ''' </summary>
         Protected Overrides Sub OnShown(e As EventArgs)
             MyBase.OnShown(e)
@@ -80,6 +84,13 @@ Namespace AcadStandIn
                 Host.NewDrawing()
             End Try
             If PlgFil <> "" Then Host.NetLoad(PlgFil)
+            If Not String.IsNullOrEmpty(Environment.GetEnvironmentVariable("XLSTANDIN_WORKBOOK")) Then
+                Try
+                    CreateObject("Excel.Application")
+                Catch ex As Exception
+                    Host.Write("Cannot start Excel: " & ex.Message & vbLf)
+                End Try
+            End If
             If ScrFil <> "" Then Host.RunScript(ScrFil)
             If Host.Quitting OrElse ClsAsk Then Close()
         End Sub

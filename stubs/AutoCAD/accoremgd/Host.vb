@@ -304,13 +304,21 @@ Namespace AcadStandIn
 
         ''' <summary>
         ''' Writes a prompt and takes the line that answers it, echoed after it; Nothing for *Cancel*
-        ''' or when no line is queued and the waiter gives none.
+        ''' or when no line is queued and the waiter gives none. While it waits it counts as a
+        ''' command running (also for a prompt of a modeless dialog after its command returned), so
+        ''' that a typed line answers it.
         ''' </summary>
         Friend Shared Function Answer(Prompt As String) As String
             Write(Prompt)
-            Do While InpQue.Count = 0 AndAlso Not Quitting AndAlso Waiter IsNot Nothing
-                If Not Waiter.Invoke Then Exit Do
-            Loop
+            Dim WasBsy = Busy
+            _Busy = True
+            Try
+                Do While InpQue.Count = 0 AndAlso Not Quitting AndAlso Waiter IsNot Nothing
+                    If Not Waiter.Invoke Then Exit Do
+                Loop
+            Finally
+                _Busy = WasBsy
+            End Try
             If InpQue.Count = 0 Then
                 Echo("*Cancel*")
                 Return Nothing
