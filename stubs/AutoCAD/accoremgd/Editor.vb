@@ -1,7 +1,8 @@
 ' Stand-in for AutoCAD's Autodesk.AutoCAD.EditorInput (accoremgd.dll): the Editor of a drawing with
 ' its command-line messages, prompts and selections, their options and results, its view (kept, not
-' drawn), and the user interaction that puts a modal dialog aside for prompts. A prompt writes its
-' message to the command line and takes the next typed line from the host (AcadStandIn.Host):
+' drawn), and the user interaction that puts a modal dialog aside for prompts; at acad.exe a waiting
+' prompt takes the typed line whatever dialog is open. A prompt writes its message to the command
+' line and takes the next typed line from the host (AcadStandIn.Host):
 '   point            x,y[,z]                      e.g. 10,20 or 10.5,-3,0
 '   entity           the entity's handle in hex   e.g. 2F
 '   selection        handles separated by spaces, or ALL (every entity of model space)
@@ -280,6 +281,51 @@ Namespace Autodesk.AutoCAD.EditorInput
 
         <System.Runtime.InteropServices.DllImport("user32.dll")>
         Private Shared Function EnableWindow(hWnd As IntPtr, bEnable As Boolean) As Boolean
+        End Function
+
+    End Class
+
+    ''' <summary>
+    ''' While a prompt waits for a line typed at acad.exe, whatever dialogs are open. Mono's toolkit
+    ''' disables the other forms while a dialog is shown modally (a disabled form passes its
+    ''' activation on to that dialog) and keeps its modal forms on a stack whose top it activates again
+    ''' whenever another window of the program is activated: typed lines would reach the dialog. So
+    ''' the modality of the open modal forms is lifted (top first) and the main window is enabled and
+    ''' activated. Dispose gives the forms still shown (not closed meanwhile) their modality back, in
+    ''' their order, the main window its state and the top form the focus. Without Mono's toolkit or a
+    ''' main window it does nothing.
+    ''' </summary>
+    Friend NotInheritable Class PromptInteraction
+        Implements IDisposable
+
+        Private Shared ReadOnly XplTyp As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+        Private ReadOnly OwnFrm As Form = TryCast(Host.Owner, Form)
+        Private ReadOnly ModFrm As Form()
+        Private ReadOnly OwnEnb As Boolean
+
+        Friend Sub New()
+            If XplTyp Is Nothing OrElse OwnFrm Is Nothing OrElse OwnFrm.IsDisposed Then Return
+            ModFrm = System.Windows.Forms.Application.OpenForms.Cast(Of Form).Where(Function(Frm) Frm.Modal AndAlso Frm.Visible).ToArray
+            For Ndx = ModFrm.Length - 1 To 0 Step -1
+                Xpl("SetModal", ModFrm(Ndx).Handle, False)
+            Next
+            OwnEnb = OwnFrm.Enabled
+            OwnFrm.Enabled = True
+            OwnFrm.Activate()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If ModFrm Is Nothing OrElse OwnFrm.IsDisposed Then Return
+            Dim ShwFrm = ModFrm.Where(Function(Frm) Not Frm.IsDisposed AndAlso Frm.Visible).ToArray
+            For Each Frm In ShwFrm
+                Xpl("SetModal", Frm.Handle, True)
+            Next
+            OwnFrm.Enabled = OwnEnb
+            If ShwFrm.Length > 0 Then ShwFrm.Last.Activate()
+        End Sub
+
+        Private Shared Function Xpl(MthNam As String, ParamArray ArgLst As Object()) As Object
+            Return XplTyp.GetMethod(MthNam, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, ArgLst)
         End Function
 
     End Class

@@ -313,9 +313,11 @@ Namespace AcadStandIn
             Dim WasBsy = Busy
             _Busy = True
             Try
-                Do While InpQue.Count = 0 AndAlso Not Quitting AndAlso Waiter IsNot Nothing
-                    If Not Waiter.Invoke Then Exit Do
-                Loop
+                Using If(Owner Is Nothing OrElse InpQue.Count > 0, Nothing, New Autodesk.AutoCAD.EditorInput.PromptInteraction)
+                    Do While InpQue.Count = 0 AndAlso Not Quitting AndAlso Waiter IsNot Nothing
+                        If Not Waiter.Invoke Then Exit Do
+                    Loop
+                End Using
             Finally
                 _Busy = WasBsy
             End Try
