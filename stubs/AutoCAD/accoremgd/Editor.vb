@@ -291,9 +291,9 @@ Namespace Autodesk.AutoCAD.EditorInput
     ''' activation on to that dialog) and keeps its modal forms on a stack whose top it activates again
     ''' whenever another window of the program is activated: typed lines would reach the dialog. So
     ''' the modality of the open modal forms is lifted (top first) and the main window is enabled and
-    ''' activated. Dispose gives the forms still shown (not closed meanwhile) their modality back, in
-    ''' their order, the main window its state and the top form the focus. Without Mono's toolkit or a
-    ''' main window it does nothing.
+    ''' activated. Dispose gives the forms still open and shown their modality back, in their order,
+    ''' the main window its state (enabled when they all closed meanwhile) and the top form the focus.
+    ''' Without Mono's toolkit or a main window it does nothing.
     ''' </summary>
     Friend NotInheritable Class PromptInteraction
         Implements IDisposable
@@ -316,11 +316,13 @@ Namespace Autodesk.AutoCAD.EditorInput
 
         Public Sub Dispose() Implements IDisposable.Dispose
             If ModFrm Is Nothing OrElse OwnFrm.IsDisposed Then Return
-            Dim ShwFrm = ModFrm.Where(Function(Frm) Not Frm.IsDisposed AndAlso Frm.Visible).ToArray
+            ' A form closed meanwhile has left the open forms, and has enabled what it disabled.
+            Dim OpnFrm = System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList
+            Dim ShwFrm = ModFrm.Where(Function(Frm) OpnFrm.Contains(Frm) AndAlso Frm.Visible).ToArray
             For Each Frm In ShwFrm
                 Xpl("SetModal", Frm.Handle, True)
             Next
-            OwnFrm.Enabled = OwnEnb
+            OwnFrm.Enabled = OwnEnb OrElse ShwFrm.Length = 0
             If ShwFrm.Length > 0 Then ShwFrm.Last.Activate()
         End Sub
 
