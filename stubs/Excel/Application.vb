@@ -117,25 +117,32 @@ Friend Class Session
     End Function
 
     ''' <summary>
-    ''' Ends the session, once: the workbooks close, saved first with XLSTANDIN_SAVE=1 (see the top
-    ''' of the file), else unsaved, and the EXCEL process is ended.
+    ''' Ends the session once, also when its EXCEL process ended (from another thread): a session
+    ''' starting meanwhile waits for it.
     ''' </summary>
     Friend Sub Finish()
         SyncLock SesLck
-            If Ended Then Return
-            Ended = True
-            If Environment.GetEnvironmentVariable("XLSTANDIN_SAVE") = "1" Then SaveAll()
-            For Each WrkBok As Workbook In Books
-                WrkBok.XlsBok.Dispose()
-            Next
-            Books.Clear()
-            AddIns.Clear()
-            ActBook = Nothing
-            If Not ExlPrc.HasExited Then
-                ExlPrc.Kill()
-                ExlPrc.WaitForExit(2000)
-            End If
+            If Not Ended Then Shut()
         End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Ends the session: the workbooks close, saved first with XLSTANDIN_SAVE=1 (see the top of the
+    ''' file), else unsaved, and the EXCEL process is ended.
+    ''' </summary>
+    Private Sub Shut()
+        Ended = True
+        If Environment.GetEnvironmentVariable("XLSTANDIN_SAVE") = "1" Then SaveAll()
+        For Each WrkBok As Workbook In Books
+            WrkBok.XlsBok.Dispose()
+        Next
+        Books.Clear()
+        AddIns.Clear()
+        ActBook = Nothing
+        If Not ExlPrc.HasExited Then
+            ExlPrc.Kill()
+            ExlPrc.WaitForExit(2000)
+        End If
     End Sub
 
     ''' <summary>
