@@ -21,6 +21,11 @@ Public Class SessionTests
         Dim OthExe = Path.Combine(WorkDir, "EXCEL")
         File.Copy(If(File.Exists("/bin/cat"), "/bin/cat", "/usr/bin/cat"), OthExe, True)
         Using OthPrc = Process.Start(New ProcessStartInfo(OthExe) With {.UseShellExecute = False, .RedirectStandardInput = True})
+            ' Listed by its name once it runs its own program, a moment after it has started.
+            Dim EndTim = Now.AddSeconds(5)
+            Do Until Process.GetProcessesByName("EXCEL").Any(Function(p) p.Id = OthPrc.Id) OrElse Now > EndTim
+                Threading.Thread.Sleep(20)
+            Loop
             Dim LstItm As New List(Of String)
             Using DlgDrv As New Dialogs
                 DlgDrv.OnForm(Of Form)(
