@@ -271,9 +271,8 @@ Namespace Autodesk.AutoCAD.EditorInput
 
         Private Shared Sub EnableOwner(Flg As Boolean)
             If Host.Owner Is Nothing Then Return
-            Dim XplTyp = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
-            If XplTyp IsNot Nothing Then
-                XplTyp.GetMethod("EnableWindow", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, {Host.Owner.Handle, Flg})
+            If PromptInteraction.XplTyp IsNot Nothing Then
+                PromptInteraction.Xpl("EnableWindow", Host.Owner.Handle, Flg)
             Else
                 EnableWindow(Host.Owner.Handle, Flg)
             End If
@@ -298,7 +297,8 @@ Namespace Autodesk.AutoCAD.EditorInput
     Friend NotInheritable Class PromptInteraction
         Implements IDisposable
 
-        Private Shared ReadOnly XplTyp As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
+        ' Mono's toolkit layer, Nothing on Windows; its internal members are called by name.
+        Friend Shared ReadOnly XplTyp As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI")
         Private ReadOnly OwnFrm As Form = TryCast(Host.Owner, Form)
         Private ReadOnly ModFrm As Form()
         Private ReadOnly OwnEnb As Boolean
@@ -326,7 +326,7 @@ Namespace Autodesk.AutoCAD.EditorInput
             If ShwFrm.Length > 0 Then ShwFrm.Last.Activate()
         End Sub
 
-        Private Shared Function Xpl(MthNam As String, ParamArray ArgLst As Object()) As Object
+        Friend Shared Function Xpl(MthNam As String, ParamArray ArgLst As Object()) As Object
             Return XplTyp.GetMethod(MthNam, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, ArgLst)
         End Function
 
