@@ -37,13 +37,37 @@ Namespace AcadStandIn
 
         Private Shared Sub RunSession()
             Application.EnableVisualStyles()
+            ' As in AutoCAD, an exception from a dialog's event is written on the command line and the session goes on.
+            Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
+            AddHandler Application.ThreadException, AddressOf DialogException
             Application.Run(New AcadWindow(CType(AppDomain.CurrentDomain.GetData("Args"), String())))
+        End Sub
+
+        ''' <summary>
+        ''' An exception from a dialog's event is written as Host writes one that leaves a command. Windows
+        ''' lets the mouse go after a click whose handler threw; Mono keeps it on that control until the next
+        ''' click, so it is let go here.
+        ''' </summary>
+        Private Shared Sub DialogException(sender As Object, e As Threading.ThreadExceptionEventArgs)
+            Host.Report(Host.LastCommand, e.Exception)
+            For Each OpnFrm As Form In Application.OpenForms
+                FreeMouse(OpnFrm)
+            Next
+        End Sub
+
+        Private Shared Sub FreeMouse(Ctl As Control)
+            If Ctl.Capture Then Ctl.Capture = False
+            For Each SubCtl As Control In Ctl.Controls
+                FreeMouse(SubCtl)
+            Next
         End Sub
 
         Public Sub New(Args As String())
             StaArg = Args
             Text = Host.Caption
             ClientSize = New Size(800, 400)
+            ' AutoCAD's main window fills the screen, and the dialogs centre on it.
+            WindowState = FormWindowState.Maximized
             Controls.Add(HisBox)
             Controls.Add(InpBox)
             Controls.Add(StaLbl)

@@ -51,6 +51,8 @@ Namespace AcadStandIn
 
         ''' <summary>A command is running.</summary>
         Public Shared ReadOnly Property Busy As Boolean
+        ''' <summary>The plug-in command that runs, or ran last: its dialogs' events belong to it.</summary>
+        Public Shared ReadOnly Property LastCommand As String = ""
         ''' <summary>QUIT was given: the window closes, the console ends its script.</summary>
         Public Shared ReadOnly Property Quitting As Boolean
 
@@ -184,8 +186,7 @@ Namespace AcadStandIn
         ''' <summary>
         ''' Loads a plug-in, once: calls Initialize of each of its public IExtensionApplication
         ''' classes, then registers the CommandMethods of its public classes. An exception from an
-        ''' Initialize is written to the command line and the others still run, but then no command
-        ''' is registered: a plug-in that refuses to start (no licence) offers none.
+        ''' Initialize is written to the command line, and the others and the registration still run.
         ''' </summary>
         Public Shared Function NetLoad(FileName As String) As Assembly
             Dim PlgAsm As Assembly
@@ -265,6 +266,7 @@ Namespace AcadStandIn
                             Write(vbCr & "Unknown command """ & CmdNam & """.  Press F1 for help.")
                             Return
                         End If
+                        _LastCommand = CmdNam
                         Dim CmdObj As Object = Nothing
                         Dim ActDoc = Application.DocumentManager.MdiActiveDocument
                         If Not CmdMth.IsStatic AndAlso Not ActDoc.CmdObj.TryGetValue(CmdMth.DeclaringType, CmdObj) Then
@@ -274,11 +276,16 @@ Namespace AcadStandIn
                         CmdMth.Invoke(CmdObj, Nothing)
                 End Select
             Catch ex As System.Exception
-                Dim InrExc = If(TypeOf ex Is TargetInvocationException AndAlso ex.InnerException IsNot Nothing, ex.InnerException, ex)
-                Write(vbCr & "Unhandled exception in " & CmdNam & ": " & InrExc.GetType.FullName & ": " & InrExc.Message)
+                Report(CmdNam, ex)
             Finally
                 _Busy = WasBsy
             End Try
+        End Sub
+
+        ''' <summary>Writes an exception that left a command, or an event of that command's dialog.</summary>
+        Public Shared Sub Report(CmdNam As String, ex As System.Exception)
+            Dim InrExc = If(TypeOf ex Is TargetInvocationException AndAlso ex.InnerException IsNot Nothing, ex.InnerException, ex)
+            Write(vbCr & "Unhandled exception in " & CmdNam & ": " & InrExc.GetType.FullName & ": " & InrExc.Message)
         End Sub
 
         ''' <summary>
