@@ -55,7 +55,7 @@ Partial Class SecLayReportDia
         '
         'OptFrm
         '
-        Me.OptFrm.AutoSize = True
+        Me.OptFrm.AutoSize = False
         Me.OptFrm.BackColor = System.Drawing.SystemColors.Control
         Me.OptFrm.Controls.Add(Me.OptLyo)
         Me.OptFrm.Dock = System.Windows.Forms.DockStyle.Fill
@@ -178,7 +178,7 @@ Partial Class SecLayReportDia
         '
         'ColFrm
         '
-        Me.ColFrm.AutoSize = True
+        Me.ColFrm.AutoSize = False
         Me.ColFrm.BackColor = System.Drawing.SystemColors.Control
         Me.ColFrm.Controls.Add(Me.ColLyo)
         Me.ColFrm.Dock = System.Windows.Forms.DockStyle.Fill
