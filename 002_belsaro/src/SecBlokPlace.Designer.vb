@@ -79,7 +79,7 @@ Partial Class SecBlokPlace
         '
         'PrmFrm
         '
-        Me.PrmFrm.AutoSize = True
+        Me.PrmFrm.AutoSize = False
         Me.PrmFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.PrmFrm.BackColor = System.Drawing.SystemColors.Control
         Me.PrmFrm.Controls.Add(Me.PrmLyo)
@@ -362,7 +362,7 @@ Partial Class SecBlokPlace
         '
         'SprFrm
         '
-        Me.SprFrm.AutoSize = True
+        Me.SprFrm.AutoSize = False
         Me.SprFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SprFrm.BackColor = System.Drawing.SystemColors.Control
         Me.SprFrm.Controls.Add(Me.SprLyo)
