@@ -87,7 +87,7 @@ Partial Class SecLayerImport
         ' 
         ' PrmFrm
         ' 
-        PrmFrm.AutoSize = True
+        PrmFrm.AutoSize = False
         PrmFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         PrmFrm.BackColor = System.Drawing.SystemColors.Control
         PrmFrm.Controls.Add(PrmLyo)
@@ -465,7 +465,7 @@ Partial Class SecLayerImport
         ' 
         ' SprFrm
         ' 
-        SprFrm.AutoSize = True
+        SprFrm.AutoSize = False
         SprFrm.BackColor = System.Drawing.SystemColors.Control
         SprFrm.Controls.Add(SprLyo)
         SprFrm.Dock = System.Windows.Forms.DockStyle.Fill
