@@ -412,7 +412,7 @@ Partial Class SecBlokCount
         'BtnLyo
         '
         Me.BtnLyo.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.BtnLyo.AutoSize = True
+        Me.BtnLyo.AutoSize = False
         Me.BtnLyo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.BtnLyo.ColumnCount = 3
         Me.FrmLyo.SetColumnSpan(Me.BtnLyo, 2)

@@ -550,7 +550,7 @@ Partial Class SecBlokPlace
         'BtnLyo
         '
         Me.BtnLyo.Anchor = System.Windows.Forms.AnchorStyles.None
-        Me.BtnLyo.AutoSize = True
+        Me.BtnLyo.AutoSize = False
         Me.BtnLyo.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.BtnLyo.ColumnCount = 3
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle)
