@@ -133,7 +133,7 @@ Partial Class SecAnnoLinkMake
         '
         'SprFrm
         '
-        Me.SprFrm.AutoSize = True
+        Me.SprFrm.AutoSize = False
         Me.SprFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SprFrm.BackColor = System.Drawing.SystemColors.Control
         Me.SprFrm.Controls.Add(Me.SprLyo)
@@ -168,7 +168,7 @@ Partial Class SecAnnoLinkMake
         '
         'XlsSht
         '
-        Me.XlsSht.AutoSize = True
+        Me.XlsSht.AutoSize = False
         Me.XlsSht.BackColor = System.Drawing.SystemColors.Control
         Me.XlsSht.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.XlsSht.Cursor = System.Windows.Forms.Cursors.Default
