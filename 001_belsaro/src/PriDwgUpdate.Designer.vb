@@ -125,7 +125,7 @@ Partial Class PriDwgUpdate
         '
         'FilFrm
         '
-        Me.FilFrm.AutoSize = True
+        Me.FilFrm.AutoSize = False
         Me.FilFrm.BackColor = System.Drawing.SystemColors.Control
         Me.FilFrm.Controls.Add(Me.FilLyo)
         Me.FilFrm.Dock = System.Windows.Forms.DockStyle.Fill
@@ -292,7 +292,7 @@ Partial Class PriDwgUpdate
         '
         'PrcFrm
         '
-        Me.PrcFrm.AutoSize = True
+        Me.PrcFrm.AutoSize = False
         Me.PrcFrm.BackColor = System.Drawing.SystemColors.Control
         Me.PrcFrm.Controls.Add(Me.PrcLyo)
         Me.PrcFrm.Dock = System.Windows.Forms.DockStyle.Fill
