@@ -70,7 +70,7 @@ Partial Class SecPathReplace
     '
     'PthFrm
     '
-    Me.PthFrm.AutoSize = True
+    Me.PthFrm.AutoSize = False
     Me.PthFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.PthFrm.BackColor = System.Drawing.SystemColors.Control
     Me.PthFrm.Controls.Add(Me.PthLyo)
@@ -219,7 +219,7 @@ Partial Class SecPathReplace
     '
     'PrcFrm
     '
-    Me.PrcFrm.AutoSize = True
+    Me.PrcFrm.AutoSize = False
     Me.PrcFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.PrcFrm.BackColor = System.Drawing.SystemColors.Control
     Me.PrcFrm.Controls.Add(Me.ProLyo)
@@ -436,7 +436,7 @@ Partial Class SecPathReplace
     '
     'OptFrm
     '
-    Me.OptFrm.AutoSize = True
+    Me.OptFrm.AutoSize = False
     Me.OptFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
     Me.OptFrm.Controls.Add(Me.OptLyo)
     Me.OptFrm.Dock = System.Windows.Forms.DockStyle.Fill
