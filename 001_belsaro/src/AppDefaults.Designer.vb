@@ -202,7 +202,7 @@ Partial Class AppDefaults
         '
         'StaFrm
         '
-        Me.StaFrm.AutoSize = True
+        Me.StaFrm.AutoSize = False
         Me.StaFrm.BackColor = System.Drawing.SystemColors.Control
         Me.StaFrm.Controls.Add(Me.StaLyo)
         Me.StaFrm.Dock = System.Windows.Forms.DockStyle.Fill
@@ -308,7 +308,7 @@ Partial Class AppDefaults
         '
         'OthFrm
         '
-        Me.OthFrm.AutoSize = True
+        Me.OthFrm.AutoSize = False
         Me.OthFrm.Controls.Add(Me.OthLyo)
         Me.OthFrm.Dock = System.Windows.Forms.DockStyle.Fill
         Me.OthFrm.Location = New System.Drawing.Point(3, 70)

@@ -334,7 +334,7 @@ Partial Class PriStyleMan
         '
         'SftFrm
         '
-        Me.SftFrm.AutoSize = True
+        Me.SftFrm.AutoSize = False
         Me.SftFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SftFrm.BackColor = System.Drawing.SystemColors.Control
         Me.SftFrm.Controls.Add(Me.ShtLyo)
@@ -460,7 +460,7 @@ Partial Class PriStyleMan
         '
         'LinFrm
         '
-        Me.LinFrm.AutoSize = True
+        Me.LinFrm.AutoSize = False
         Me.LinFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.LinFrm.BackColor = System.Drawing.SystemColors.Control
         Me.LinFrm.Controls.Add(Me.LinLyo)
@@ -801,7 +801,7 @@ Partial Class PriStyleMan
         '
         'InsFrm
         '
-        Me.InsFrm.AutoSize = True
+        Me.InsFrm.AutoSize = False
         Me.InsFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.InsFrm.BackColor = System.Drawing.SystemColors.Control
         Me.InsFrm.Controls.Add(Me.InsLyo)
@@ -849,7 +849,7 @@ Partial Class PriStyleMan
         '
         'BakFrm
         '
-        Me.BakFrm.AutoSize = True
+        Me.BakFrm.AutoSize = False
         Me.BakFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.BakFrm.BackColor = System.Drawing.SystemColors.Control
         Me.BakFrm.Controls.Add(Me.BakLyo)
@@ -960,7 +960,7 @@ Partial Class PriStyleMan
         '
         'ColFrm
         '
-        Me.ColFrm.AutoSize = True
+        Me.ColFrm.AutoSize = False
         Me.ColFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.ColFrm.BackColor = System.Drawing.SystemColors.Control
         Me.ColFrm.Controls.Add(Me.ColLyo)
@@ -1130,7 +1130,7 @@ Partial Class PriStyleMan
         '
         'SizFrm
         '
-        Me.SizFrm.AutoSize = True
+        Me.SizFrm.AutoSize = False
         Me.SizFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SizFrm.BackColor = System.Drawing.SystemColors.Control
         Me.SizFrm.Controls.Add(Me.SizLyo)
@@ -1277,7 +1277,7 @@ Partial Class PriStyleMan
         '
         'FntFrm
         '
-        Me.FntFrm.AutoSize = True
+        Me.FntFrm.AutoSize = False
         Me.FntFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.FntFrm.BackColor = System.Drawing.SystemColors.Control
         Me.FntFrm.Controls.Add(Me.FntLyo)
@@ -1698,7 +1698,7 @@ Partial Class PriStyleMan
         '
         'ProFrm
         '
-        Me.ProFrm.AutoSize = True
+        Me.ProFrm.AutoSize = False
         Me.ProFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.ProFrm.BackColor = System.Drawing.SystemColors.Control
         Me.ProFrm.Controls.Add(Me.ProLyo)
@@ -1831,7 +1831,7 @@ Partial Class PriStyleMan
         '
         'LayFrm
         '
-        Me.LayFrm.AutoSize = True
+        Me.LayFrm.AutoSize = False
         Me.LayFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.LayFrm.BackColor = System.Drawing.SystemColors.Control
         Me.LayFrm.Controls.Add(Me.LayLyo)
