@@ -237,7 +237,7 @@ Partial Class AppDefaults
         'BtnLyo
         '
         Me.BtnLyo.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.BtnLyo.AutoSize = True
+        Me.BtnLyo.AutoSize = False
         Me.BtnLyo.ColumnCount = 3
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
