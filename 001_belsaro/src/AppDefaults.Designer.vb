@@ -202,7 +202,7 @@ Partial Class AppDefaults
         '
         'StaFrm
         '
-        Me.StaFrm.AutoSize = True
+        Me.StaFrm.AutoSize = False
         Me.StaFrm.BackColor = System.Drawing.SystemColors.Control
         Me.StaFrm.Controls.Add(Me.StaLyo)
         Me.StaFrm.Dock = System.Windows.Forms.DockStyle.Fill
@@ -237,7 +237,7 @@ Partial Class AppDefaults
         'BtnLyo
         '
         Me.BtnLyo.Anchor = System.Windows.Forms.AnchorStyles.Top
-        Me.BtnLyo.AutoSize = True
+        Me.BtnLyo.AutoSize = False
         Me.BtnLyo.ColumnCount = 3
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
@@ -308,7 +308,7 @@ Partial Class AppDefaults
         '
         'OthFrm
         '
-        Me.OthFrm.AutoSize = True
+        Me.OthFrm.AutoSize = False
         Me.OthFrm.Controls.Add(Me.OthLyo)
         Me.OthFrm.Dock = System.Windows.Forms.DockStyle.Fill
         Me.OthFrm.Location = New System.Drawing.Point(3, 70)
