@@ -260,6 +260,7 @@ Partial Class AppAbout
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(11.0!, 24.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(1371, 513)
         Me.Controls.Add(Me.FrmLyo)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow

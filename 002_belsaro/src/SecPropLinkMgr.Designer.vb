@@ -93,7 +93,7 @@ Partial Class SecPropLinkMgr
         '
         'SprFrm
         '
-        Me.SprFrm.AutoSize = True
+        Me.SprFrm.AutoSize = False
         Me.SprFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SprFrm.BackColor = System.Drawing.SystemColors.Control
         Me.SprFrm.Controls.Add(Me.SprLyo)
@@ -304,7 +304,7 @@ Partial Class SecPropLinkMgr
         '
         'InsertParms
         '
-        Me.InsertParms.AutoSize = True
+        Me.InsertParms.AutoSize = False
         Me.InsertParms.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.InsertParms.BackColor = System.Drawing.SystemColors.Control
         Me.InsertParms.Controls.Add(Me.ExpLyo)
@@ -357,7 +357,7 @@ Partial Class SecPropLinkMgr
         '
         'SrcFrm
         '
-        Me.SrcFrm.AutoSize = True
+        Me.SrcFrm.AutoSize = False
         Me.SrcFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.SrcFrm.BackColor = System.Drawing.SystemColors.Control
         Me.SrcFrm.Controls.Add(Me.SrcLyo)
@@ -564,7 +564,7 @@ Partial Class SecPropLinkMgr
         '
         'AdvFrm
         '
-        Me.AdvFrm.AutoSize = True
+        Me.AdvFrm.AutoSize = False
         Me.AdvFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.AdvFrm.BackColor = System.Drawing.SystemColors.Control
         Me.AdvFrm.Controls.Add(Me.AdvLyo)
@@ -665,7 +665,7 @@ Partial Class SecPropLinkMgr
         '
         'NumFrm
         '
-        Me.NumFrm.AutoSize = True
+        Me.NumFrm.AutoSize = False
         Me.NumFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.NumFrm.BackColor = System.Drawing.SystemColors.Control
         Me.NumFrm.Controls.Add(Me.NumLyo)
@@ -757,7 +757,7 @@ Partial Class SecPropLinkMgr
         '
         'LnkFrm
         '
-        Me.LnkFrm.AutoSize = True
+        Me.LnkFrm.AutoSize = False
         Me.LnkFrm.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
         Me.LnkFrm.BackColor = System.Drawing.SystemColors.Control
         Me.LnkFrm.Controls.Add(Me.LnkLyo)
