@@ -320,7 +320,7 @@ Namespace AcadStandIn
             Dim WasBsy = Busy
             _Busy = True
             Try
-                Using If(Owner Is Nothing OrElse InpQue.Count > 0, Nothing, New Autodesk.AutoCAD.EditorInput.PromptInteraction)
+                Using If(InpQue.Count > 0, Nothing, New Autodesk.AutoCAD.EditorInput.PromptInteraction)
                     Do While InpQue.Count = 0 AndAlso Not Quitting AndAlso Waiter IsNot Nothing
                         If Not Waiter.Invoke Then Exit Do
                     Loop
