@@ -8,8 +8,9 @@ Partial Public Module AppConsSupp
     ''' running, so that callers can start one with CreateNewObject.
     ''' </summary>
     ''' <remarks>
-    ''' Mono keeps no running-object table and throws NotImplementedException; there a new object is
-    ''' created instead, and the Excel stand-in makes every instance a view of the one running Excel.
+    ''' Mono keeps no running-object table and throws NotImplementedException. There the server runs
+    ''' while a process named by the ProgId's first part (EXCEL) runs; only then is a new object
+    ''' created instead, which the Excel stand-in makes a view of the one running Excel.
     ''' </remarks>
     Public Function GetActiveObject(ProgId As String) As Object
         Dim RtnObj As Object
@@ -17,6 +18,7 @@ Partial Public Module AppConsSupp
         Try
             RtnObj = Marshal.GetActiveObject(ProgId)
         Catch ExcSub1 As NotImplementedException
+            If Process.GetProcessesByName(ProgId.Split("."c)(0).ToUpperInvariant()).Length = 0 Then Throw New COMException("Operation unavailable", &H800401E3)
             RtnObj = CreateObject(ProgId)
         End Try
         Return RtnObj

@@ -1,5 +1,6 @@
 ' Stand-in for Microsoft Excel's Application object, the COM class "Excel.Application" that the plug-in
-' reaches late-bound (CreateObject, and GetActiveObject, which falls back to CreateObject on Mono).
+' reaches late-bound (CreateObject, and GetActiveObject, which on Mono creates one while a
+' process named EXCEL runs).
 '
 ' Every Application made in a process is a view of the one running Excel of that process (Session).
 ' While it runs, a process named EXCEL runs too: a copy of cat named EXCEL, in the folder xlstandin

@@ -88,6 +88,26 @@ Public Class LayerTests
     End Sub
 
     <Fact>
+    Public Sub LayerReportStartsExcelWithANewWorkbookWhenNoneRuns()
+        OpenDrawing("LayerTests-noexcel.dwg", LayDwg)
+        ExcelOn()
+        Using DlgDrv As New Dialogs
+            DlgDrv.OnForm(Of belsaro.SecLayReportDia)(
+                Sub(Frm)
+                    Ctl(Of CheckBox)(Frm, "IncSta").Checked = False
+                    Ctl(Of CheckBox)(Frm, "UseBmp").Checked = False
+                    Press(Frm, "Accept")
+                End Sub)
+            RunCommand("XLLAYERREPORT")
+            Assert.Equal(0, DlgDrv.Pending)
+        End Using
+        Dim XlsApp As Object = CreateObject("Excel.Application")
+        Assert.Equal({"Book1"}, From XlsBok In CType(XlsApp.Workbooks, IEnumerable) Select CStr(XlsBok.Name))
+        Assert.Equal("Name", XlsApp.Range("A1").Value)
+        ExcelOn()
+    End Sub
+
+    <Fact>
     Public Sub LayerFileSavesTheLayersAsXlsx()
         Dim DwgPth = OpenDrawing("LayerTests-file.dwg", LayDwg)
         Dim XlsPth = Path.ChangeExtension(DwgPth, ".xlsx")
@@ -208,14 +228,14 @@ Public Class LayerTests
         ExcelOn(MakeBook("LayerTests-nosolids.xlsx"), "Sheet1!A1")
         RunCommand("XLSOLIDEXPORT", "A2")
         Assert.Equal("", BookCell(SaveExcel(), "A1"))
-        ' Excel fails to start on a workbook that is gone.
-        ExcelOn(Path.Combine(WorkDir, "LayerTests-gone.xlsx"), "Sheet1!A1")
+        ' No Excel runs, and this export starts none.
+        ExcelOn()
         Using DlgDrv As New Dialogs
             Dim CmdLog = RunCommand("XLSOLIDEXPORT", "A0")
             Assert.Equal({"Excel Does Not Appear Ready"}, DlgDrv.Boxes)
-            Assert.Contains("Cannot create ActiveX component.", CmdLog)
+            Assert.Contains("Operation unavailable", CmdLog)
         End Using
-        ExcelOn()
+        Assert.Empty(Process.GetProcessesByName("EXCEL"))
     End Sub
 
 End Class

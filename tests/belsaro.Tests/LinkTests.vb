@@ -95,8 +95,6 @@ Public Class LinkTests
         StyLns(Array.IndexOf(StyLns, "TextLayer") + 1) = "LinkTests-Text"
         File.WriteAllLines(Path.Combine(Path.GetDirectoryName(DwgPth), "LinkTests.XSF"), StyLns)
         ExcelOn(BokPth, "Sheet1!A1:B3")
-        ' The user has Excel open on the workbook.
-        CreateObject("Excel.Application")
         Dim FilTxt = "", SizTxt = "", RngTxt = "", StaTxt = "", SclTxt = "", StyNms As String() = Nothing
         Using DlgDrv As New Dialogs, MainWnd = MainWindow()
             DlgDrv.OnForm(Of belsaro.PriCreateNew)(
@@ -152,7 +150,6 @@ Public Class LinkTests
             Bok.Save()
         End Using
         Dim BokTim = File.GetLastWriteTime(BokPth)
-        ' Excel starts on the picture only when Accept looks for it.
         ExcelOn(BokPth, "Sheet1!Logo")
         Dim RngTxt = "", StaTxt = "", SavChk = True
         Using DlgDrv As New Dialogs, MainWnd = MainWindow()
@@ -160,6 +157,8 @@ Public Class LinkTests
                 Sub(Frm)
                     Ctl(Of TextBox)(Frm, "HorPos").Text = "5"
                     Ctl(Of TextBox)(Frm, "VerPos").Text = "6"
+                    ' The dialog's opening selected the used range; the user selects the picture again.
+                    ExcelOn(BokPth, "Sheet1!Logo")
                     Press(Frm, "Accept")
                     ' The user selects the named range in Excel and checks again.
                     CreateObject("Excel.Application").ActiveSheet.Range("A1:B2").Select()

@@ -109,7 +109,8 @@ Public Class ManagerTests
         Dim OldDat = New DateTime(2020, 1, 1).ToString
         OpenDrawing("ManagerTests-rows.dwg", LinkLines("BELSARO_MGRA", BokPth, "0", OldDat, "0,0").
                     Concat(LinkLines("BELSARO_MGRB", BokPth, "0", OldDat, "0,50")).ToArray)
-        ExcelOn()
+        ' Launch opens the row's workbook in the Excel that runs.
+        ExcelOn(MakeBook("ManagerTests-open.xlsx"))
         Dim InsHnd As String
         Using Trn = ActiveDb.TransactionManager.StartTransaction
             InsHnd = SpaceInserts(Trn).Single(Function(r) r.Name = "BELSARO_MGRB").Handle.Value.ToString("X")

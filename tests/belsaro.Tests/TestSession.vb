@@ -81,8 +81,8 @@ Public Module TestSession
     End Function
 
     ''' <summary>
-    ''' Ends any running Excel, so that the next one starts as the user left it: on the workbook and
-    ''' selection given (or on nothing).
+    ''' Ends any running Excel, then, as acad.exe does when XLSTANDIN_WORKBOOK is set, starts Excel on
+    ''' the workbook and selection given, as the user left it. Without a workbook no Excel runs.
     ''' </summary>
     Public Sub ExcelOn(Optional BokPth As String = Nothing, Optional Selection As String = Nothing)
         For Each ExlPrc In Process.GetProcessesByName("EXCEL")
@@ -99,6 +99,7 @@ Public Module TestSession
         Loop
         Environment.SetEnvironmentVariable("XLSTANDIN_WORKBOOK", BokPth)
         Environment.SetEnvironmentVariable("XLSTANDIN_SELECTION", Selection)
+        If BokPth IsNot Nothing Then CreateObject("Excel.Application")
     End Sub
 
     ''' <summary>
