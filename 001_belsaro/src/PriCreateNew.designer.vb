@@ -104,7 +104,7 @@ Partial Public Class PriCreateNew
         Me.OptFrm.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.OptFrm.AutoSize = True
+        Me.OptFrm.AutoSize = False
         Me.OptFrm.BackColor = System.Drawing.SystemColors.Control
         Me.OptFrm.Controls.Add(Me.OptLyo)
         Me.OptFrm.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
@@ -295,7 +295,7 @@ Partial Public Class PriCreateNew
         Me.InsFrm.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.InsFrm.AutoSize = True
+        Me.InsFrm.AutoSize = False
         Me.InsFrm.BackColor = System.Drawing.SystemColors.Control
         Me.InsFrm.Controls.Add(Me.InsLyo)
         Me.InsFrm.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
