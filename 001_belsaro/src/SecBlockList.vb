@@ -182,7 +182,7 @@ Module SecBlockList
             ' Reuses a running Excel; otherwise a new visible one is started with a workbook so
             ' Selection has a sheet to read.
             SheetApp = GenMarshal.GetActiveObject("Excel.Application")
-        Catch ex As Exception
+        Catch ex As System.Exception
             SheetApp = GenMarshal.CreateNewObject("Excel.Application")
             SheetApp.Application.Visible = True
             SheetApp.Workbooks.Add()

@@ -70,6 +70,17 @@ Public Class BlockTests
     End Sub
 
     <Fact>
+    Public Sub BlockListStartsExcelWithANewWorkbookWhenNoneRuns()
+        OpenDrawing("BlockTests-noexcel.dwg", BlkDwg)
+        ExcelOn()
+        Assert.DoesNotContain("Exception", RunCommand("XLBLOCKLIST"))
+        Dim XlsApp As Object = CreateObject("Excel.Application")
+        Assert.Equal("Book1", XlsApp.ActiveWorkbook.Name)
+        Assert.Equal("DOOR", XlsApp.Range("B2").Value)
+        ExcelOn()
+    End Sub
+
+    <Fact>
     Public Sub BlockCountWritesTheCountsOfThePickedInserts()
         OpenDrawing("BlockTests-count.dwg", BlkDwg)
         ExcelOn(MakeBook("BlockTests-count.xlsx"), "Sheet1!C5")
