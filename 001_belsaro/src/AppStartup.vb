@@ -97,6 +97,7 @@ Public Class AppStartup
                 ' .NET assembly.
                 rkApp.SetValue("LOADCTRLS", 2, Microsoft.Win32.RegistryValueKind.DWord)
                 rkApp.SetValue("MANAGED", 1, Microsoft.Win32.RegistryValueKind.DWord)
+                rkApp.Close()
 
                 strMessage = vbCr & "*** BELSARO Registered for Autoloading ***" & vbCrLf
                 defaultListener.WriteLine("DS: belsaro DelayedHookup A2")
@@ -116,6 +117,7 @@ Public Class AppStartup
                     defaultListener.WriteLine("DS: belsaro DelayedHookup A3")
                     Application.DocumentManager.MdiActiveDocument.Editor.WriteMessage(strMessage)
                 End If
+                regPath.Close()
             End If
 
             defaultListener.WriteLine("DS: belsaro DelayedHookup B")
