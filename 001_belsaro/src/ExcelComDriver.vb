@@ -32,7 +32,7 @@ Public Class ExcelComDriver
         For I As Integer = 1 To C
             ' Columns are widened first so that the row AutoFit measures wrapped text against wide
             ' columns. The columns are then fitted to their content.
-            _AppObj.ActiveSheet.Columns(I).ColumnWidth = 100
+            _AppObj.ActiveSheet.UsedRange.Columns(I).ColumnWidth = 100
         Next
         _AppObj.ActiveSheet.UsedRange.Select()
         _AppObj.ActiveSheet.UsedRange.Rows.AutoFit()
@@ -152,14 +152,19 @@ Public Class ExcelComDriver
             RW += 1
         Next
         AutoFit()
+        ExportTable = True
     End Function
 
     Public Function FileClose(ByVal FilNam As String) As Boolean
         FileClose = Nothing
         Try
             Dim FilDex As Integer = FileIndex(FilNam)
-            If FilDex > -1 Then _AppObj.Workbooks(FilDex).Close(False)
+            If FilDex > -1 Then
+                _AppObj.Workbooks(FilDex).Close(False)
+                FileClose = True
+            End If
         Catch ex As Exception
+            _LstErr = ex.ToString
         End Try
     End Function
 
@@ -257,11 +262,15 @@ Public Class ExcelComDriver
             _LstErr = ""
         Catch ex As Exception
             If AllNew Then
-                _AppObj = CreateNewObject("Excel.Application")
-                _AppObj.Workbooks.Add()
-                _AppObj.Visible = False
-                _AppOpn = True
-                _LstErr = ""
+                Try
+                    _AppObj = CreateNewObject("Excel.Application")
+                    _AppObj.Workbooks.Add()
+                    _AppObj.Visible = False
+                    _AppOpn = True
+                    _LstErr = ""
+                Catch ex2 As Exception
+                    _LstErr = ex2.ToString
+                End Try
             End If
             If _AppObj Is Nothing Then _LstErr = ex.ToString
         End Try
@@ -340,14 +349,20 @@ Public Class ExcelComDriver
     Public Sub SaveFile()
         ' Alerts are off so overwrite or format prompts cannot block the automated save.
         _AppObj.DisplayAlerts = False
-        _AppObj.ActiveWorkbook.Save()
-        _AppObj.DisplayAlerts = True
+        Try
+            _AppObj.ActiveWorkbook.Save()
+        Finally
+            _AppObj.DisplayAlerts = True
+        End Try
     End Sub
 
     Public Sub SaveFileAs(ByVal FilNam As String)
         _AppObj.DisplayAlerts = False
-        _AppObj.ActiveWorkbook.SaveAs(FilNam)
-        _AppObj.DisplayAlerts = True
+        Try
+            _AppObj.ActiveWorkbook.SaveAs(FilNam)
+        Finally
+            _AppObj.DisplayAlerts = True
+        End Try
     End Sub
 
     Public Sub SetParaeters()
