@@ -509,7 +509,7 @@ Partial Public Class PriCreateNew
         Me.ConLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.ConLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.ConLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.ConLyo.Controls.Add(Me.SelAre, 1, 2)
+        Me.ConLyo.Controls.Add(Me.SelAre, 2, 2)
         Me.ConLyo.Controls.Add(Me.ConChk, 0, 0)
         Me.ConLyo.Controls.Add(Me.ConSav, 2, 3)
         Me.ConLyo.Controls.Add(Me.ConFil, 2, 0)
