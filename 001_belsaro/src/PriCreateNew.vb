@@ -33,16 +33,18 @@ Public Class PriCreateNew
                         OleExc.ActiveSheet.UsedRange.Select()
                         SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Only One Cell Selected, Expanded To Used Range!", True)
                     End If
-                ElseIf TypeName(OleExc.Selection) = "Picture" Or TypeName(OleExc.Selection) = "ShapeRange" Then
-                    ' A picture or shape selection stops the command here; DisplayStatus instead
-                    ' replaces such a selection with the used range.
+                Else
+                    ' Any other selection, or none, stops the command here; DisplayStatus instead
+                    ' replaces a picture or shape selection with the used range.
                     MessageBox.Show(Me, "Invalid Selection!" & vbCrLf & _
                                   "(Selection must be a range of cells)", "BELSARO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    GenMarshal.ReleaseObject(OleExc)
                     OleExc = Nothing
                 End If
             Catch ex As Exception
                 ' Any COM failure while inspecting the selection is treated the same as Excel not
                 ' running.
+                GenMarshal.ReleaseObject(OleExc)
                 OleExc = Nothing
             End Try
         End If
@@ -53,7 +55,13 @@ Public Class PriCreateNew
         ' An existing table or defined name is reused. Otherwise a new workbook name is generated
         ' and added.
         Dim RngNam As String = GetRangeName(OleExc.Selection, OleExc)
+        ConRng.Tag = If(RngNam = "", "NEW", "OLD")
         If RngNam = "" Then RngNam = GenerateAndAddRangeName(OleExc.Selection)
+        If RngNam = "" Then
+            MessageBox.Show(Me, "Unable to create a named range in the workbook!", "BELSARO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            GenMarshal.ReleaseObject(OleExc)
+            Return
+        End If
         ConRng.Text = RngNam
         ' The COM reference is released before drawing starts; only the RngNam string is used
         ' after this.
@@ -118,8 +126,8 @@ Public Class PriCreateNew
 
                         '*** Create spreadsheet if it doesn't exist
                         If ConRng.Tag = "NEW" Then
-                            ' ConRng.Tag is set to "NEW" by DisplayStatus when no existing name
-                            ' matched the selection.
+                            ' ConRng.Tag is set to "NEW" when no existing name matched the
+                            ' selection.
                             ExcDri.RangeName = ConRng.Text
                             If ConSav.Checked Then ExcDri.SaveFile()
                         End If
@@ -145,7 +153,7 @@ Public Class PriCreateNew
                         Dim FilTim As String = ExcDri.GetDateTime(XLsFil)
                         ' A relative path needs a titled drawing to be relative to; if it cannot
                         ' be built, the full path is kept.
-                        If UseRel AndAlso _
+                        If RelPth.Checked AndAlso _
                             SupExtEditor.Titled(SupExtEditor.ActEdt) Then
                             Dim FilRel As String = GenSystem.GetRelativePath(SupExtEditor.FullName(SupExtEditor.ActEdt), XLsFil)
                             If GenStrings.IsValid(FilRel) Then XLsFil = FilRel
@@ -210,7 +218,7 @@ Public Class PriCreateNew
                 End Using
                 SupExtEditor.Redraw(SupExtEditor.ActEdt, Nothing, 1)
             End If
-            If ConRng.Tag = "NEW" And ConSav.Checked Then
+            If ConRng.Tag = "NEW" And Not ConSav.Checked Then
                 SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> A new link named " & RngNam & " was created.", True)
                 SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> The linked spreadsheet should be saved before closing !!!", True)
             End If
@@ -288,7 +296,7 @@ Public Class PriCreateNew
 
         '*** Check for drawing title
         If SupExtEditor.Titled(SupExtEditor.ActEdt) Then
-            ' RelPth is read only here. Changing the checkbox afterwards does not change UseRel
+            ' UseRel is set only here. Changing the checkbox afterwards does not change UseRel
             ' while the dialog stays open.
             UseRel = RelPth.Checked
         Else
@@ -360,14 +368,15 @@ Public Class PriCreateNew
     Public Function WorkbookLevelAddress(rng) As String
         Dim tmp As String = ""
         Dim shtNam As String = rng.Parent.Name
+        If Not System.Text.RegularExpressions.Regex.IsMatch(shtNam, "^[\p{L}_][\p{L}\p{N}_.]*$") Then shtNam = "'" & shtNam.Replace("'", "''") & "'"
         Dim ra As Object
         Dim i As Integer = 0
         For Each ra In rng.Areas
             If i > 0 Then tmp &= ","
-            tmp = tmp & "=" & shtNam & "!" & ra.Address
+            tmp = tmp & shtNam & "!" & ra.Address
             i = i + 1
         Next
-        Return tmp
+        Return "=" & tmp
     End Function
     '*** Name range
     Public Function GetRangeName(ByVal rng As Object, ByVal appObj As Object) As String
@@ -442,8 +451,8 @@ Public Class PriCreateNew
 
         '*** Generate Defined Name
         Try
-            ' A range's Parent.Parent is its workbook. If the name cannot be added, the failure is
-            ' ignored and the generated name is still returned.
+            ' A range's Parent.Parent is its workbook. If the name cannot be added, an empty
+            ' string is returned.
             ret = rng.Parent.Parent
         Catch
         End Try
@@ -452,7 +461,10 @@ Public Class PriCreateNew
             Try
                 ret.Names.Add(Name:=rngNam, RefersTo:=rng)
             Catch
+                rngNam = ""
             End Try
+        Else
+            rngNam = ""
         End If
 
         Return rngNam
@@ -483,6 +495,10 @@ Public Class PriCreateNew
 
                 '*** Continue
                 Dim OleWrk As Object = OleExc.ActiveWorkbook
+                If OleWrk Is Nothing Then
+                    GenMarshal.ReleaseObject(OleExc)
+                    Return
+                End If
                 Dim OleSht As Object = OleWrk.Sheets(1)
 
                 ' When the first sheet is not a worksheet, for example a chart sheet, the second
