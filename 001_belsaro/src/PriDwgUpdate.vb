@@ -200,7 +200,9 @@ Public Class PriDwgUpdate
             GenSystem.DoEvents()
 
             Dim iCount As Integer = 0
-            For Each strFile As String In SrcLst.Items
+            Dim oFiles(SrcLst.Items.Count - 1) As Object
+            SrcLst.Items.CopyTo(oFiles, 0)
+            For Each strFile As String In oFiles
 
                 Dim blnTest As Boolean = False
 
@@ -216,6 +218,7 @@ Public Class PriDwgUpdate
                         ' Each drawing is read into a side database without opening it as a
                         ' document. FileShare.ReadWrite allows reading drawings that are open
                         ' elsewhere.
+                        Try
                         Using oDB As New Database(False, True)
                             Using oDBT As Transaction = oDB.TransactionManager.StartTransaction
                                 oDB.ReadDwgFile(strFile, IO.FileShare.ReadWrite, False, vbNullString)
@@ -284,6 +287,9 @@ Public Class PriDwgUpdate
 
                             End Using
                         End Using
+                        Catch ex As Exception
+                            SupExtEditor.EchoString(SupExtEditor.ActEdt, "[" & Path.GetFileName(strFile) & "] " & ex.Message, True)
+                        End Try
 
                     Else
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, "[" & Path.GetFileName(strFile) & "] Incompatible Drawing!", True)
@@ -298,7 +304,7 @@ Public Class PriDwgUpdate
 
                 iCount += 1
                 ' For example, 3 of 8 files gives 37.5, and CInt rounds that to 38.
-                Dim iPct As Integer = CInt((iCount / SrcLst.Items.Count) * 100)
+                Dim iPct As Integer = CInt((iCount / oFiles.Length) * 100)
                 ProBar.Value = iPct
                 ProLbl.Text = iPct.ToString & "%"
                 GenSystem.DoEvents()
