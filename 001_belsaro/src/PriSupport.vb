@@ -223,12 +223,12 @@ Module PriSupport
 
                     Case 8 ' Metafile
                         Dim pFilNam As String = New String(br.ReadChars(br.ReadInt16))
+                        Dim pInsX As Double = br.ReadDouble
+                        Dim pInsY As Double = br.ReadDouble
+                        Dim pInsPoint As New Point3d(pInsX, pInsY, 0)
+                        Dim pBndWid As Double = br.ReadDouble
+                        Dim pBndHei As Double = br.ReadDouble
                         If (GenSystem.FileExists(pFilNam)) Then
-                            Dim pInsX As Double = br.ReadDouble
-                            Dim pInsY As Double = br.ReadDouble
-                            Dim pInsPoint As New Point3d(pInsX, pInsY, 0)
-                            Dim pBndWid As Double = br.ReadDouble
-                            Dim pBndHei As Double = br.ReadDouble
                             Dim pOidLst As List(Of ObjectId) = GenMetafile.ImportWMF(btr, pFilNam)
                             If (pOidLst.Count > 0) Then
                                 Dim pExt As New Extents3d
@@ -401,6 +401,7 @@ Module PriSupport
                                             Next
                                         End If
                                         EchoString(ActEdt, "DS> Processing Range (" & xLnkDat.LnkNam & ") ...", False)
+                                        bKeepGoing = True
                                         Dim xFilNam As String = xCAX.RangeToFile(xLnkDat.SclFac)
                                         If (GenStrings.IsValid(xFilNam)) Then
                                             If (DrawToBlock(xFilNam, xBtr.ObjectId)) Then
