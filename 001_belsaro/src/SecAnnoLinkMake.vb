@@ -132,6 +132,7 @@ Public Class SecAnnoLinkMake
                 Dim RowMax As Integer = SelAct.Columns.Count
                 Using TrsAct As Transaction =
                         SupExtDatabase.ActDbs.TransactionManager.StartTransaction
+                    Dim CelUse As New HashSet(Of String)
                     For Each LinRec As String In MulRec
                         Dim RecLst As List(Of String) = New List(Of String)(LinRec.Split("¦"c))
                         Dim SchTxt As String = RecLst(1)
@@ -159,7 +160,8 @@ Public Class SecAnnoLinkMake
                                     Case "EndsWith"
                                         CelEqu = CelVal.ToUpper.EndsWith(SchTxt.ToUpper)
                                 End Select
-                                If CelEqu Then
+                                If CelEqu AndAlso Not CelUse.Contains(RowIdx & "," & ColIdx) Then
+                                    CelUse.Add(RowIdx & "," & ColIdx)
                                     MrgRow = RowIdx
                                     MrgCol = ColIdx
                                     CelLoc = True
@@ -194,6 +196,7 @@ Public Class SecAnnoLinkMake
                 End Using
                 GenMarshal.ReleaseObject(XlsApp)
             Catch ExcPrb As Exception
+                MsgBox(ExcPrb.Message, MsgBoxStyle.Exclamation, Me.Text)
             End Try
             SupExtEditor.Redraw(SupExtEditor.ActEdt(), Nothing, 1)
         Else
@@ -276,15 +279,16 @@ Public Class SecAnnoLinkMake
         If ObjRes.IsValid = True Then
             RngNam = "XLTOOL_" & GenDateTime.DateTimeKey(Nothing)
             Dim XlsApp As New Object
-            XlsApp = GenMarshal.GetActiveObject("Excel.Application")
             Try
-                ' The whole current Excel selection is named. A failure here is ignored and the
-                ' link data is still written.
+                XlsApp = GenMarshal.GetActiveObject("Excel.Application")
+                ' The whole current Excel selection is named. The link data is written only when
+                ' the name was added.
                 XlsApp.Names.Add(RngNam, XlsApp.Selection)
+                AddXData(ObjRes, False)
             Catch ExcRes As Exception
+                SupExtEditor.EchoString(SupExtEditor.ActEdt, "DS> Excel Range Name Could Not Be Added", True)
             End Try
             GenMarshal.ReleaseObject(XlsApp)
-            AddXData(ObjRes, False)
             SupExtEditor.Redraw(SupExtEditor.ActEdt, Nothing, 1)
         End If
         SupExtEditor.FormShow(SupExtEditor.ActEdt(), Me, False)
