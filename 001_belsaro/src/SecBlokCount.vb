@@ -62,8 +62,10 @@ Public Class SecBlokCount
                         ExlApp.ActiveCell.Value = Tay
                         Cnt = Cnt + 1
                     Next
-                    Dim AclRng As Object = ExlApp.Range(ExlApp.Cells(Acr, Acc), ExlApp.Cells(Acr + BlkLst.SelectedItems.Count - 1, Acc + 1))
-                    Call AutoFitWithMinWidth(AclRng)
+                    If BlkLst.SelectedItems.Count > 0 Then
+                        Dim AclRng As Object = ExlApp.Range(ExlApp.Cells(Acr, Acc), ExlApp.Cells(Acr + BlkLst.SelectedItems.Count - 1, Acc + 1))
+                        Call AutoFitWithMinWidth(AclRng)
+                    End If
                     With ExlApp
                         ' Leaves Excel's active cell back at the start cell.
                         .Cells(Acr, Acc).Activate
@@ -96,6 +98,7 @@ Public Class SecBlokCount
             End With
             ExlApp.Workbooks.Add()
         End Try
+        If ExlApp.Workbooks.Count = 0 Then ExlApp.Workbooks.Add()
         Return ExlApp
     End Function
 
@@ -197,6 +200,7 @@ Public Class SecBlokCount
         Dim AclRes As Autodesk.AutoCAD.EditorInput.PromptSelectionResult = ActEdt.GetSelection(Filter)
         If AclRes.Status = Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then
             OidLst = New List(Of ObjectId)(AclRes.Value.GetObjectIds)
+            BlkLst.Items.Clear()
             ObjRes.Text = "(" & OidLst.Count.ToString & ") Objects Selected"
             Using Txs As Transaction = ActDbs.TransactionManager.StartTransaction
                 For Each AclOid As ObjectId In OidLst
