@@ -269,6 +269,8 @@ Public Class SecLayReportDia
                 ExlApp.ScreenUpdating = True
                 If UseBmp.Checked Then
                     ' The pictures are already embedded, so the temp bitmaps are no longer needed.
+                    IO.File.Delete(BmpUse)
+                    IO.File.Delete(BmpUNu)
                     IO.File.Delete(BmpFrz)
                     IO.File.Delete(BmpLoc)
                     IO.File.Delete(BmpNop)
@@ -282,6 +284,12 @@ Public Class SecLayReportDia
                 ' Errors are echoed to the command line. Execution then continues to the release
                 ' of Excel, the commit and the close.
                 EchoString(ActEdt, ex.ToString, True)
+                If ExlApp IsNot Nothing Then
+                    ExlApp.DisplayAlerts = True
+                    ExlApp.Interactive = True
+                    ExlApp.Calculation = -4105
+                    ExlApp.ScreenUpdating = True
+                End If
             Finally
                 ' This releases the COM reference on every path, including after an error.
                 ExcelStop(ExlApp)
