@@ -16,6 +16,7 @@ Public Class SecLayerImport
 
     Private Sub Accept_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Accept.Click
         Dim Tmp As String = ""
+        If WrkArr Is Nothing Then Exit Sub
         Dim TotRows As Integer = UBound(WrkArr) + 1
         Dim TotCols As Integer = UBound(WrkArr, 2) + 1
         Dim I As Integer
@@ -89,6 +90,7 @@ Public Class SecLayerImport
                         End If
                         MyLayer.IsLocked = ToBoolean(Tmp)
                         If LayCol.Text.StartsWith("[") Then
+                            Tmp = ""
                             For I = 0 To TotCols - 1
                                 If "[" & WrkArr(0, I) & "]" = LayCol.Text Then
                                     If Not WrkArr(RowLoop, I) = "" Then
