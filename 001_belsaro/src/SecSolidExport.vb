@@ -6,6 +6,7 @@ Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.EditorInput
 Imports Autodesk.AutoCAD.Geometry
+Imports System.Globalization
 Public Module SecSolidExport
 
 	Public Sub SolidExportSub()
@@ -47,14 +48,14 @@ Public Module SecSolidExport
 				DsoRow(1) = DsoObj.NumChanges
 				DsoRow(2) = DsoObj.Area
 
-				' Each vector is joined as X,Y,Z using N3, e.g. 1.5 becomes "1.500". N3 also adds
-				' group separators from the current culture.
-				DsoRow(3) = DsoObj.MassProperties.Centroid.X.ToString("N3") & "," & DsoObj.MassProperties.Centroid.Y.ToString("N3") & "," & DsoObj.MassProperties.Centroid.Z.ToString("N3")
-				DsoRow(4) = DsoObj.MassProperties.Extents.MinPoint.X.ToString("N3") & "," & DsoObj.MassProperties.Extents.MinPoint.Y.ToString("N3") & "," & DsoObj.MassProperties.Extents.MinPoint.Z.ToString("N3")
-				DsoRow(5) = DsoObj.MassProperties.Extents.MaxPoint.X.ToString("N3") & "," & DsoObj.MassProperties.Extents.MaxPoint.Y.ToString("N3") & "," & DsoObj.MassProperties.Extents.MaxPoint.Z.ToString("N3")
-				DsoRow(6) = DsoObj.MassProperties.MomentsOfIntertia.X.ToString("N3") & "," & DsoObj.MassProperties.MomentsOfIntertia.Y.ToString("N3") & "," & DsoObj.MassProperties.MomentsOfIntertia.Z.ToString("N3")
-				DsoRow(7) = DsoObj.MassProperties.ProductsOfIntertia.X.ToString("N3") & "," & DsoObj.MassProperties.ProductsOfIntertia.Y.ToString("N3") & "," & DsoObj.MassProperties.ProductsOfIntertia.Z.ToString("N3")
-				DsoRow(8) = DsoObj.MassProperties.RadiiOfGyration.X.ToString("N3") & "," & DsoObj.MassProperties.RadiiOfGyration.Y.ToString("N3") & "," & DsoObj.MassProperties.RadiiOfGyration.Z.ToString("N3")
+				' Each vector is joined as X,Y,Z using F3, e.g. 1.5 becomes "1.500". F3 with the
+				' invariant culture adds no group separators and always uses a dot decimal mark.
+				DsoRow(3) = DsoObj.MassProperties.Centroid.X.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.Centroid.Y.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.Centroid.Z.ToString("F3", CultureInfo.InvariantCulture)
+				DsoRow(4) = DsoObj.MassProperties.Extents.MinPoint.X.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.Extents.MinPoint.Y.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.Extents.MinPoint.Z.ToString("F3", CultureInfo.InvariantCulture)
+				DsoRow(5) = DsoObj.MassProperties.Extents.MaxPoint.X.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.Extents.MaxPoint.Y.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.Extents.MaxPoint.Z.ToString("F3", CultureInfo.InvariantCulture)
+				DsoRow(6) = DsoObj.MassProperties.MomentsOfIntertia.X.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.MomentsOfIntertia.Y.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.MomentsOfIntertia.Z.ToString("F3", CultureInfo.InvariantCulture)
+				DsoRow(7) = DsoObj.MassProperties.ProductsOfIntertia.X.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.ProductsOfIntertia.Y.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.ProductsOfIntertia.Z.ToString("F3", CultureInfo.InvariantCulture)
+				DsoRow(8) = DsoObj.MassProperties.RadiiOfGyration.X.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.RadiiOfGyration.Y.ToString("F3", CultureInfo.InvariantCulture) & "," & DsoObj.MassProperties.RadiiOfGyration.Z.ToString("F3", CultureInfo.InvariantCulture)
 				DsoRow(9) = CType(DsoObj.MassProperties.Volume, Double)
 			Next
 
