@@ -503,7 +503,7 @@ Partial Class PriCreateNew
         ConLyo.ColumnStyles.Add(New ColumnStyle())
         ConLyo.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100F))
         ConLyo.ColumnStyles.Add(New ColumnStyle())
-        ConLyo.Controls.Add(SelAre, 1, 2)
+        ConLyo.Controls.Add(SelAre, 2, 2)
         ConLyo.Controls.Add(ConChk, 0, 0)
         ConLyo.Controls.Add(ConSav, 2, 3)
         ConLyo.Controls.Add(ConFil, 2, 0)
