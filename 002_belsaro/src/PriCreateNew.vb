@@ -42,18 +42,27 @@ Public Class PriCreateNew
         Dim intCount As Integer = 0
         Dim rngArea As Object
 
-        strSheetName = rng.Parent.Name
+        strSheetName = QuoteSheetName(rng.Parent.Name)
 
         For Each rngArea In rng.Areas
-            If intCount > 0 Then strAddress &= ","
-            ' Each area becomes "=Sheet!address". A single area on Sheet1 gives
+            If intCount > 0 Then strAddress &= "," Else strAddress &= "="
+            ' Each area becomes "Sheet!address" after a single leading "=". A single area on Sheet1 gives
             ' "=Sheet1!$A$1:$C$5", which is the text compared with Name.RefersTo below.
-            strAddress &= "=" & strSheetName & "!" & rngArea.Address
+            strAddress &= strSheetName & "!" & rngArea.Address
 
             intCount = intCount + 1
         Next
 
         Return strAddress
+    End Function
+    'Wrap a worksheet name in single quotes when Excel would do so in a reference
+    Private Function QuoteSheetName(ByVal strName As String) As String
+        Dim needQuote As Boolean = strName.Length = 0 OrElse Char.IsDigit(strName(0))
+        For Each c As Char In strName
+            If Not (Char.IsLetterOrDigit(c) OrElse c = "_"c OrElse c = "."c) Then needQuote = True
+        Next
+        If needQuote Then Return "'" & strName.Replace("'", "''") & "'"
+        Return strName
     End Function
     'Determines a range name if any
     Public Function GetRangeName(ByVal rng As Object, ByVal appObj As Object) As String
@@ -216,6 +225,10 @@ Public Class PriCreateNew
 
                 'Now get the workbook, the the worksheet, and the stylesheet
                 Dim wbk As Object = xls.ActiveWorkbook
+                If wbk Is Nothing Then
+                    GenMarshal.ReleaseObject(xls)
+                    Return
+                End If
                 ' The first sheet is used unless it is not a worksheet and a second sheet exists.
                 Dim wks As Object = wbk.Sheets(1)
                 Dim stb As Object
@@ -307,14 +320,16 @@ Public Class PriCreateNew
                         SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> Only One Cell Selected, Expanded To Used Range!", True)
                     End If
                     'Make sure we did not pick up a chart name instead of a range name
-                ElseIf TypeName(xls.Selection) = "Picture" Or TypeName(xls.Selection) = "ShapeRange" Then
+                Else
                     MessageBox.Show(Me, "Invalid Selection!" & vbCrLf & "(Selection must be a range of cells)", "BELSARO",
                                     MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     ' Setting xls to Nothing stops the rest of the routine. A COM failure below
                     ' does the same without showing a message.
+                    GenMarshal.ReleaseObject(xls)
                     xls = Nothing
                 End If
             Catch ex As Exception
+                GenMarshal.ReleaseObject(xls)
                 xls = Nothing
             End Try
         End If
@@ -330,6 +345,9 @@ Public Class PriCreateNew
             ' No existing name covers the selection, so a workbook-level name is created for it.
             If strRng = "" Then
                 strRng = GenerateAndAddRangeName(xls.Selection)
+                ConRng.Tag = "NEW"
+            Else
+                ConRng.Tag = "OLD"
             End If
             Console.WriteLine("BELSARO" & vbTab & "strRng" & vbTab & Quote(strRng))
             'Store the RangeName for actions later in the routine
@@ -448,7 +466,7 @@ Public Class PriCreateNew
                             ' an error message is collected.
                             Dim datime As String = xlc.GetDateTime(tmpnam)
                             'Check for relative path option
-                            If UseRel AndAlso Titled(ActEdt()) Then
+                            If RelPth.Checked AndAlso Titled(ActEdt()) Then
                                 ' The path is made relative to the drawing's own file. If no
                                 ' relative path can be built, tmpnam keeps the absolute workbook
                                 ' path.
@@ -543,7 +561,7 @@ Public Class PriCreateNew
                 End If
 
                 'If the linked workbook contents were altered, but not saved yet, then remind the user
-                If ConRng.Tag = "NEW" And ConSav.Checked Then
+                If ConRng.Tag = "NEW" And Not ConSav.Checked Then
                     'Write a reminder to the user that the spread still needs to be saved
                     SupExtEditor.EchoString(SupExtEditor.ActEdt(), "DS> A new link named " & strRng & " was created.", True)
 
