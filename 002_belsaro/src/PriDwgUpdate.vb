@@ -1,5 +1,6 @@
 Imports Autodesk.AutoCAD.DatabaseServices
 Imports System.IO
+Imports System.Linq
 Imports System.Windows.Forms
 Partial Public Class PriDwgUpdate
     ''' <summary>
@@ -126,7 +127,9 @@ Partial Public Class PriDwgUpdate
             ProLbl.Text = "0%"
             GenSystem.DoEvents()
 
-            For Each Itm As String In SrcLst.Items
+            Dim Itms As String() = SrcLst.Items.Cast(Of String)().ToArray()
+
+            For Each Itm As String In Itms
                 Verbose = False
 
                 If PrcAct Then
@@ -134,6 +137,7 @@ Partial Public Class PriDwgUpdate
 
                     ' Drawings newer than this host can read are reported and skipped before
                     ' ReadDwgFile is tried.
+                    Try
                     If SupExtDrawing.DwgVersInt(Itm) <= SupExtDrawing.DwgVersMax() Then
                         ' No default drawing and no document, so the file is read into a side
                         ' database without opening it in the editor.
@@ -203,6 +207,10 @@ Partial Public Class PriDwgUpdate
                     Else
                         SupExtEditor.EchoString(SupExtEditor.ActEdt, "[" & Path.GetFileName(Itm) & "] Incompatible Drawing!", True)
                     End If
+                    Catch
+                        Verbose = False
+                        SupExtEditor.EchoString(SupExtEditor.ActEdt, "[" & Path.GetFileName(Itm) & "] Unable to Read Drawing!", True)
+                    End Try
 
                     ' Every scanned file gets a row, incompatible ones included; the checkbox
                     ' starts ticked only for outdated drawings.
@@ -211,7 +219,7 @@ Partial Public Class PriDwgUpdate
                     FilCnt = FilCnt + 1
                     ' The division is floating point and is rounded into the integer: 1 of 3 gives
                     ' 33, 2 of 3 gives 67.
-                    ProVal = FilCnt / SrcLst.Items.Count * 100
+                    ProVal = FilCnt / Itms.Length * 100
                     ProBar.Value = ProVal
                     ProLbl.Text = ProVal.ToString & "%"
                     GenSystem.DoEvents()
