@@ -268,10 +268,10 @@ Public Class PriManager
     End Sub
 
     Private Sub OptInf_Click(sender As Object, e As EventArgs) Handles OptInf.Click
-        ' Exactly one selected row is required, but the block is read from the current cell's row.
+        ' Exactly one selected row is required, and the block is read from that row.
         If WrkGrd.SelectedRows.Count <> 1 Then MsgBox("Select A Single Record", MsgBoxStyle.Exclamation, Me.Text) : Exit Sub
         Dim MsgStr As String = ""
-        Dim ObjSel As ObjectId = CType(WrkGrd.Rows(WrkGrd.CurrentCell.RowIndex).Tag, ObjectId)
+        Dim ObjSel As ObjectId = CType(WrkGrd.SelectedRows(0).Tag, ObjectId)
         Dim GrpCod(7) As Short
         Dim GrpVal(7) As Object
         Using TR1 = SupExtDatabase.ActDbs.TransactionManager.StartTransaction
@@ -300,8 +300,8 @@ Public Class PriManager
     ''' </summary>
     Private Sub OptRun_Click(sender As Object, e As EventArgs) Handles OptRun.Click
         If WrkGrd.SelectedRows.Count <> 1 Then MsgBox("Select A Single Record", MsgBoxStyle.Exclamation, Me.Text) : Exit Sub
-        Dim FilNam As String = CType(WrkGrd.Item("FilLnk", WrkGrd.CurrentCell.RowIndex).Value, String)
-        Dim LnkNam As String = CType(WrkGrd.Item("LnkNam", WrkGrd.CurrentCell.RowIndex).Value, String)
+        Dim FilNam As String = CType(WrkGrd.Item("FilLnk", WrkGrd.SelectedRows(0).Index).Value, String)
+        Dim LnkNam As String = CType(WrkGrd.Item("LnkNam", WrkGrd.SelectedRows(0).Index).Value, String)
         Dim FilFul As String = AppSupport.ActualFileName(FilNam)
         If Not IO.File.Exists(FilFul) Then Exit Sub
         Using ComHan = New ExcelComDriver(False)
