@@ -125,6 +125,7 @@ Public Class SecAnnoLinkMake
                 Dim RowCnt As Integer = XlsSel.Rows.Count
                 Dim ColCnt As Integer = XlsSel.Columns.Count
                 Using Tx1 As Transaction = ActDbs.TransactionManager.StartTransaction
+                    Dim CelUse As New HashSet(Of String)
                     For Each StrRec As String In StrLst
                         Dim XlsLst As New List(Of String)(StrRec.Split("¦", StringSplitOptions.None))
                         Dim XldVal As String = XlsLst.Item(1)
@@ -155,7 +156,8 @@ Public Class SecAnnoLinkMake
                                         MatTru = CelVal.ToUpper.EndsWith(XldVal.ToUpper)
                                 End Select
                                 ' Cells are scanned row by row, and the first match wins.
-                                If MatTru Then
+                                If MatTru AndAlso Not CelUse.Contains(RowOfs & "," & ColOfs) Then
+                                    CelUse.Add(RowOfs & "," & ColOfs)
                                     RowPos = RowOfs
                                     ColPos = ColOfs
                                     FndMat = True
@@ -201,6 +203,7 @@ Public Class SecAnnoLinkMake
                 End Using
                 ReleaseObject(XlsApp)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, Me.Text)
             End Try
             Redraw(ActEdt, Nothing, 1)
         Else
@@ -274,17 +277,21 @@ Public Class SecAnnoLinkMake
         ' mtext, so no name or xdata is written.
         If AnnOid.IsValid Then
             RngNam = "XLTOOL_" & DateTimeKey(Nothing)
-            Dim XlsApp As Object = GetActiveObject("Excel.Application")
+            Dim XlsApp As Object = Nothing
+            Dim NamAdd As Boolean = False
             Try
+                XlsApp = GetActiveObject("Excel.Application")
                 With XlsApp
                     ' The name covers the whole Excel selection, which single mode limits to one
-                    ' cell. If adding the name fails, the xdata is still written.
+                    ' cell. If adding the name fails, no xdata is written.
                     .Names.Add(RngNam, .Selection)
                 End With
-            Catch
+                NamAdd = True
+            Catch ex As Exception
+                EchoString(ActEdt(), "DS> Excel Range Name Could Not Be Added", True)
             End Try
-            ReleaseObject(XlsApp)
-            AddXData(AnnOid)
+            If XlsApp IsNot Nothing Then ReleaseObject(XlsApp)
+            If NamAdd Then AddXData(AnnOid)
             Redraw(ActEdt, Nothing, 1)
         End If
         FormShow(ActEdt, Me, False)
