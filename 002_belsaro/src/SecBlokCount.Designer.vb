@@ -289,7 +289,7 @@ Partial Class SecBlokCount
         ShoHlp.AutoSizeMode = AutoSizeMode.GrowAndShrink
         ShoHlp.BackColor = SystemColors.Control
         ShoHlp.Cursor = Cursors.Default
-        ShoHlp.DialogResult = DialogResult.Cancel
+        ShoHlp.DialogResult = DialogResult.None
         ShoHlp.Font = New Font("Microsoft Sans Serif", 8.25F)
         ShoHlp.ForeColor = SystemColors.ControlText
         ShoHlp.Location = New Point(117, 3)
