@@ -58,8 +58,10 @@ Public Class SecBlokCount
                         Next
                         ' Row 5 with 3 names selected gives rows 5 to 7 across columns Col and Col
                         ' + 1.
-                        Dim TrgRng = ExlApp.Range(ExlApp.Cells(Row, Col), ExlApp.Cells(Row + BlkLst.SelectedItems.Count - 1, Col + 1))
-                        AutoFitWithMinWidth(TrgRng)
+                        If BlkLst.SelectedItems.Count > 0 Then
+                            Dim TrgRng = ExlApp.Range(ExlApp.Cells(Row, Col), ExlApp.Cells(Row + BlkLst.SelectedItems.Count - 1, Col + 1))
+                            AutoFitWithMinWidth(TrgRng)
+                        End If
                         ExlApp.Cells(Row, Col).Activate()
                         TRX.Commit()
                     End Using
@@ -85,6 +87,7 @@ Public Class SecBlokCount
             ExlApp.Application.Visible = True
             ExlApp.Workbooks.Add()
         End Try
+        If ExlApp.Workbooks.Count = 0 Then ExlApp.Workbooks.Add()
         Return ExlApp
     End Function
 
