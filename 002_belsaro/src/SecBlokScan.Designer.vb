@@ -66,7 +66,7 @@ Partial Class SecBlokScan
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 33.33333!))
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
         Me.BtnLyo.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 20.0!))
-        Me.BtnLyo.Controls.Add(Me.Cancel, 0, 0)
+        Me.BtnLyo.Controls.Add(Me.Cancel, 1, 0)
         Me.BtnLyo.Controls.Add(Me.ShoHlp, 2, 0)
         Me.BtnLyo.Controls.Add(Me.Accept, 0, 0)
         Me.BtnLyo.Location = New System.Drawing.Point(149, 353)
