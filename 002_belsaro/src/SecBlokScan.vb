@@ -29,7 +29,7 @@ Public Class SecBlokScan
                     If DwgVersInt(DwgName) <= DwgVersMax() Then
                         ' This creates a database with no default drawing and no document, so it
                         ' only receives the file read below.
-                        Dim SecDat As New Database(False, True)
+                        Using SecDat As New Database(False, True)
                         Using ST As Transaction = SecDat.TransactionManager.StartTransaction
                             ' FileShare.ReadWrite lets drawings that are open elsewhere still be
                             ' read.
@@ -135,6 +135,7 @@ Public Class SecBlokScan
                                     Next
                                 End If
                             Next
+                        End Using
                         End Using
                     Else
                         EchoString(ActEdt, "[" & Path.GetFileName(DwgName) & "] Incompatible Drawing!", True)
