@@ -340,6 +340,12 @@ Public Class SecLayReportDia
                 ' After an error, the transaction is still committed and the dialog still closes.
                 ' The error text is only echoed to the editor.
                 EchoString(ActEdt, ex.ToString, True)
+                If AppXls IsNot Nothing Then
+                    AppXls.DisplayAlerts = True
+                    AppXls.Interactive = True
+                    AppXls.Calculation = -4105
+                    AppXls.ScreenUpdating = True
+                End If
             Finally
                 ' The COM reference to Excel is released whether or not the export finished.
                 ExcelStop(AppXls)
