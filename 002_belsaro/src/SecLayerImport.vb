@@ -86,6 +86,7 @@ Partial Public Class SecLayerImport
 					End If
 					LayT.IsLocked = ToBoolean(LayTmp)
 
+					LayTmp = ""
 					If LayCol.Text.StartsWith("[") Then
 						For ColCur As Integer = 0 To TotCol - 1
 							If ($"[{WrkArr(0, ColCur)}]" = LayCol.Text) AndAlso (WrkArr(RowCur, ColCur) <> "") Then
@@ -306,10 +307,14 @@ Partial Public Class SecLayerImport
 				' These are the full-sheet sizes of the older and newer Excel grids.
 				If (TotRows.Text = "65536" And TotCols.Text = "256") Or (TotRows.Text = "1048576" And TotCols.Text = "16384") Then
 					MsgBox("Notice: Entire sheet is selected!  Select only the portion" & vbCrLf & "of the sheet containing data you wish to process," & vbCrLf & "then choose the checkmark button to try again.", MsgBoxStyle.ApplicationModal)
+					ReleaseObject(Sel)
+					ReleaseObject(Wks)
 					GoTo GetOut
 				End If
 				If (TotRows.Text = "1" And TotCols.Text = "1") Then
 					MsgBox("Notice: Only one cell is selected!  Select all of the rows" & vbCrLf & "of the sheet containing data you wish to process," & vbCrLf & "then choose the checkmark button to try again.", MsgBoxStyle.ApplicationModal)
+					ReleaseObject(Sel)
+					ReleaseObject(Wks)
 					GoTo GetOut
 				End If
 				TotRow = Sel.Rows.Count
@@ -325,12 +330,14 @@ Partial Public Class SecLayerImport
 						' cell as formatted, not its raw value.
 						SelRng = Sel(RowCur + 1, ColCur + 1)
 						strCell = SelRng.Text
+						ReleaseObject(SelRng)
 						WrkArr(RowCur, ColCur) = strCell
 					Next
 					SupExtEditor.ProgressBump(ActEdt)
 				Next
 
-				ReleaseObject(X)
+				ReleaseObject(Sel)
+				ReleaseObject(Wks)
 				SupExtEditor.ProgressStop(ActEdt)
 			Else
 				MsgBox("Microsoft Excel Version is not supported" & vbCrLf &
@@ -338,6 +345,7 @@ Partial Public Class SecLayerImport
 			End If
 
 GetOut:
+			ReleaseObject(X)
 			Me.Cursor = Cursors.Default
 			DoEvents()
 		Else
