@@ -124,7 +124,9 @@ Public Class SecPathReplace
         DoEvents()
         'Loop through each file in listbox
         Dim TthDrw As Integer = 0
-        For Each fname As String In SrcLst.Items
+        Dim FilArr(SrcLst.Items.Count - 1) As Object
+        SrcLst.Items.CopyTo(FilArr, 0)
+        For Each fname As String In FilArr
           Dim ModDwg As Boolean = False
           'Check if stop button is pressed
           If Not PrcAct Then Exit For
@@ -136,6 +138,7 @@ Public Class SecPathReplace
           End If
           ' The database is built empty and without a document, so the file is processed without
           ' being opened in the editor.
+          Try
           Using dB As New Database(False, True)
             Using t As Transaction = dB.TransactionManager.StartTransaction()
               'Open the drawing into memory
@@ -266,12 +269,15 @@ Public Class SecPathReplace
               End If
             End Using 'Trans
           End Using 'Data
+          Catch ex As System.Exception
+            EchoString(ActEdt, "[" + Path.GetFileName(fname) + "] " + ex.Message, True)
+          End Try
 NxtDwg:
           'update the progress bar once completed
           TthDrw = TthDrw + 1
           ' VB "/" divides as floating point and the Integer assignment rounds the result. For
           ' example, file 2 of 3 gives 66.67, which is shown as 67%.
-          Dim Pct As Integer = TthDrw / SrcLst.Items.Count * 100
+          Dim Pct As Integer = TthDrw / FilArr.Length * 100
           SetValue(ProBar, Pct)
           ProLbl.Text = Pct.ToString + "%"
           DoEvents()
