@@ -12,7 +12,12 @@ Partial Public Module AppConsSupp
         If ChkFil.ToUpper.StartsWith("HTTP") Then
             ' The prefix test ignores case, so https addresses are also checked through a web
             ' request.
-            RtnBol = WebFileInfo(ChkFil).Item1
+            Try
+                Dim WebInf As Tuple(Of Boolean, Long, Date) = WebFileInfo(ChkFil)
+                RtnBol = WebInf IsNot Nothing AndAlso WebInf.Item1
+            Catch ExcWeb As WebException
+                RtnBol = False
+            End Try
         Else
             FilExi = System.IO.File.Exists(ChkFil)
             RtnBol = FilExi
