@@ -916,6 +916,7 @@ Partial Public Module AppConsSupp
                         If ItlBol = True Then FntStl = Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic
                     End If
 
+                    If WmfFnt IsNot Nothing Then WmfFnt.Dispose()
                     WmfFnt = New System.Drawing.Font(TxtStr, IntHgt, FntStl)
                 Case EmfPlusRecordType.WmfCreatePenIndirect
                     WmfWid = CInt(RecDat(2)) - 1
