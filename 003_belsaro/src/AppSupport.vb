@@ -242,12 +242,12 @@ Public Module AppSupport
                     Case 8
                         '   Windows Metafile
                         Dim WmfNam As String = New String(BinRea.ReadChars(BinRea.ReadInt16))
+                        Dim XIns As Double = BinRea.ReadDouble
+                        Dim YIns As Double = BinRea.ReadDouble
+                        Dim PntIns As New Point3d(XIns, YIns, 0)
+                        Dim WmfWid As Double = BinRea.ReadDouble
+                        Dim WmfHgt As Double = BinRea.ReadDouble
                         If AppConsSupp.FileExists(WmfNam) Then
-                            Dim XIns As Double = BinRea.ReadDouble
-                            Dim YIns As Double = BinRea.ReadDouble
-                            Dim PntIns As New Point3d(XIns, YIns, 0)
-                            Dim WmfWid As Double = BinRea.ReadDouble
-                            Dim WmfHgt As Double = BinRea.ReadDouble
                             Dim WmfLst As List(Of ObjectId) = AppConsSupp.ImportWMF(BlkRec, WmfNam)
                             If WmfLst.Count > 0 Then
                                 Dim WmfExt As New Extents3d()
@@ -386,7 +386,7 @@ Public Module AppSupport
     ''' <remarks></remarks>
     Public Function FindStyleByName(ByVal BasNam As String, ByVal FilExt As String) As String
         Dim RetPat As String = ""
-        Dim AllStyLst As List(Of String) = AppSupport.FindStylesAll("XSF")
+        Dim AllStyLst As List(Of String) = AppSupport.FindStylesAll(FilExt)
         For Each FilNam As String In AllStyLst
             ' The comparison ignores case and the first match in search order wins. Returns ""
             ' when nothing matches.
@@ -434,11 +434,11 @@ Public Module AppSupport
                     Using StrRea As New StreamReader(FilStr)
                         ' The file alternates key lines and value lines. An odd line count leaves
                         ' the last value Nothing, and a repeated key makes Add throw.
-                        Do
+                        Do Until StrRea.EndOfStream
                             Dim KeyVal As String = StrRea.ReadLine
                             Dim StrVal As String = StrRea.ReadLine
                             RetRst.Add(KeyVal, StrVal)
-                        Loop Until StrRea.EndOfStream
+                        Loop
                         StrRea.Close()
                     End Using
                     '       Check for New Version Value entries and add default if necessary
@@ -448,7 +448,7 @@ Public Module AppSupport
                     FilStr.Close()
                 End Using
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             EchoString(ActEdt, "Error Reading File: " & ex.Message, True)
         End Try
         Return RetRst
@@ -478,7 +478,7 @@ Public Module AppSupport
                 StrWrt.Close()
                 RetChk = True
             End Using
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             EchoString(ActEdt, "Error Writing File: " & ex.Message, True)
         End Try
         Return RetChk
