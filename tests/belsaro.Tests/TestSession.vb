@@ -179,13 +179,28 @@ Public Class Dialogs
             Dim AnsBtn = Btns.FirstOrDefault(Function(b) b.Text.Replace("&", "") = AnsTxt)
             If AnsBtn Is Nothing Then AnsBtn = Btns(0)
             AnsBtn.PerformClick()
-        ElseIf Stps.Count > 0 AndAlso Stps.Peek.Key.IsInstanceOfType(TopFrm) Then
+        ElseIf Stps.Count > 0 AndAlso Stps.Peek.Key.IsInstanceOfType(TopFrm) AndAlso Not InHandler(TopFrm) Then
             ' Run after the tick (a busy timer does not tick again) and taken off first: a step that
             ' opens another dialog lets the message boxes and the next steps run inside it.
             Dim Stp = Stps.Dequeue().Value
             TopFrm.BeginInvoke(New Action(Sub() RunStep(Stp, TopFrm)))
         End If
     End Sub
+
+    ''' <summary>
+    ''' True while a handler of the dialog still runs and lets the messages through with DoEvents, as
+    ''' a Shown handler that reads Excel does (Mono raises Shown before the modal loop pumps): a
+    ''' person acts once the dialog waits in its loop, so the step waits for a later tick.
+    ''' </summary>
+    Private Shared Function InHandler(Frm As Form) As Boolean
+        For Each StkFrm In New StackTrace().GetFrames()
+            Dim StkTyp = StkFrm.GetMethod()?.DeclaringType
+            If StkTyp Is Nothing Then Continue For
+            If StkTyp Is Frm.GetType OrElse StkTyp.DeclaringType Is Frm.GetType Then Return True
+            If StkTyp Is GetType(Application) AndAlso StkFrm.GetMethod().Name = "RunLoop" Then Return False
+        Next
+        Return False
+    End Function
 
     ''' <summary>
     ''' A step that fails closes its dialog, so that the command ends; the failure is thrown when the
