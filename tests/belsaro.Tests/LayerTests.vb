@@ -160,9 +160,10 @@ Public Class LayerTests
         Dim BokPth = MakeBook("LayerTests-import.xlsx",
             "A1", "Name", "B1", "On", "C1", "Freeze", "D1", "Lock", "E1", "Color", "F1", "Linetype", "G1", "Lineweight", "H1", "Plot", "I1", "Description", "J1", "Transparency",
             "A2", "Walls", "B2", "N", "C2", "Y", "D2", "N", "E2", "255,128,0", "F2", "DASHED", "G2", "0.35", "H2", "N", "I2", "Outer walls", "J2", "50",
-            "A3", "Doors", "B3", "Y", "C3", "N", "D3", "Y", "E3", "blue", "H3", "Y")
-        ' Excel runs, on the rows selected.
-        ExcelOn(BokPth, "Sheet1!A1:J3")
+            "A3", "Doors", "B3", "Y", "C3", "N", "D3", "Y", "E3", "blue", "H3", "Y",
+            "A4", "Old", "D4", "Y")
+        ' Excel runs, on the rows selected; an empty Color cell keeps the layer's color.
+        ExcelOn(BokPth, "Sheet1!A1:J4")
         CreateObject("Excel.Application")
         Dim RowTxt = ""
         Using DlgDrv As New Dialogs
@@ -175,7 +176,7 @@ Public Class LayerTests
             Assert.Equal(0, DlgDrv.Pending)
             Assert.Empty(DlgDrv.Boxes)
         End Using
-        Assert.Equal("3x10", RowTxt)
+        Assert.Equal("4x10", RowTxt)
         Using Trn = ActiveDb.TransactionManager.StartTransaction
             Dim LayTbl As LayerTable = Trn.GetObject(ActiveDb.LayerTableId, OpenMode.ForRead)
             Dim Walls As LayerTableRecord = Trn.GetObject(LayTbl("Walls"), OpenMode.ForRead)
@@ -206,16 +207,21 @@ Public Class LayerTests
         OpenDrawing("LayerTests-solids.dwg",
             "3DSOLID h=A0 origin=0,0,0 a=2,0,0 b=0,3,0 c=0,0,4",
             "3DSOLID h=A1 origin=10,0,0 a=1,0,0 b=0,1,0 c=0,0,1 changes=2",
-            "LINE h=A2 from=0,0 to=5,5")
+            "LINE h=A2 from=0,0 to=5,5",
+            "3DSOLID h=A3 origin=1000,0,0 a=1,0,0 b=0,1,0 c=0,0,1")
         ExcelOn(MakeBook("LayerTests-solids.xlsx"), "Sheet1!B2")
-        RunCommand("XLSOLIDEXPORT", "A0 A1 A2")
+        RunCommand("XLSOLIDEXPORT", "A0 A1 A2 A3")
         Using Bok As New XLWorkbook(SaveExcel())
             Dim Sht = Bok.Worksheet("Sheet1")
             Assert.Equal({"ObjectId", "Changes", "Area", "Centroid", "ExtMin", "ExtMax", "Moments", "Products", "Radii", "Volume"}, RowText(Sht, 2, 2, 10))
             Assert.Equal({"160", "1", "52", "1.000,1.500,2.000", "0.000,0.000,0.000", "2.000,3.000,4.000"}, RowText(Sht, 3, 2, 6))
             Assert.Equal("24", Sht.Cell(3, 11).GetFormattedString)
             Assert.Equal({"161", "2", "6", "10.500,0.500,0.500", "10.000,0.000,0.000", "11.000,1.000,1.000"}, RowText(Sht, 4, 2, 6))
-            Assert.Equal("", Sht.Cell(5, 2).GetFormattedString)
+            ' Coordinates of 1000 and more are written without group separators.
+            Assert.Equal({"1000.500,0.500,0.500", "1000.000,0.000,0.000", "1001.000,1.000,1.000"}, RowText(Sht, 5, 5, 3))
+            Assert.Equal("", Sht.Cell(6, 2).GetFormattedString)
+            ' Only the table's columns are fitted; column A, left of it, keeps its width.
+            Assert.True(Sht.Column(1).Width < 100)
         End Using
     End Sub
 
