@@ -365,7 +365,7 @@ Public Class ExcelComDriver
         End Try
     End Sub
 
-    Public Sub SetParaeters()
+    Public Sub SetParameters()
         If _AppObj IsNot Nothing Then
             _AppObj.ErrorCheckingOptions.BackgroundChecking = False
         End If
