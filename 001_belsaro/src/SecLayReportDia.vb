@@ -263,10 +263,6 @@ Public Class SecLayReportDia
                 ' Cnt is now the number of layers + 1. This selects column A of the first row
                 ' after the report, not the anchor column.
                 ExlApp.Cells(ExlRow + Cnt, 1).Activate
-                ExlApp.DisplayAlerts = True
-                ExlApp.Interactive = True
-                ExlApp.Calculation = -4105
-                ExlApp.ScreenUpdating = True
                 If UseBmp.Checked Then
                     ' The pictures are already embedded, so the temp bitmaps are no longer needed.
                     IO.File.Delete(BmpUse)
@@ -284,13 +280,14 @@ Public Class SecLayReportDia
                 ' Errors are echoed to the command line. Execution then continues to the release
                 ' of Excel, the commit and the close.
                 EchoString(ActEdt, ex.ToString, True)
+            Finally
+                ' Excel is handed back to the user as it was, also after an error.
                 If ExlApp IsNot Nothing Then
                     ExlApp.DisplayAlerts = True
                     ExlApp.Interactive = True
                     ExlApp.Calculation = -4105
                     ExlApp.ScreenUpdating = True
                 End If
-            Finally
                 ' This releases the COM reference on every path, including after an error.
                 ExcelStop(ExlApp)
             End Try

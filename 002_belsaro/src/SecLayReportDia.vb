@@ -318,10 +318,6 @@ Public Class SecLayReportDia
                 ' This moves to column 1 of the first empty row under the report, not to the
                 ' starting column.
                 AppXls.Cells(ExcRow + ExcRis, 1).Activate
-                AppXls.DisplayAlerts = True
-                AppXls.Interactive = True
-                AppXls.Calculation = -4105 'automatikus szmoclás visszakapcsolása
-                AppXls.ScreenUpdating = True
 
                 If UseBmp.Checked Then
                     System.IO.File.Delete(ExcUsd)
@@ -340,13 +336,14 @@ Public Class SecLayReportDia
                 ' After an error, the transaction is still committed and the dialog still closes.
                 ' The error text is only echoed to the editor.
                 EchoString(ActEdt, ex.ToString, True)
+            Finally
+                ' Excel is handed back to the user as it was, also after an error.
                 If AppXls IsNot Nothing Then
                     AppXls.DisplayAlerts = True
                     AppXls.Interactive = True
-                    AppXls.Calculation = -4105
+                    AppXls.Calculation = -4105 'automatikus szmoclás visszakapcsolása
                     AppXls.ScreenUpdating = True
                 End If
-            Finally
                 ' The COM reference to Excel is released whether or not the export finished.
                 ExcelStop(AppXls)
             End Try
