@@ -8,11 +8,6 @@ Imports Autodesk.AutoCAD.Geometry
 ''' registry when it closes and read back when it loads.
 ''' </summary>
 Public Class PriCreateNew
-    ''' <summary>
-    ''' Set once in MainForm_Load. It is True only when the drawing has a title and RelPth was
-    ''' checked at load time.
-    ''' </summary>
-    Dim UseRel As Boolean = False
     Dim IsInit As Boolean = True
 
     ''' <summary>
@@ -295,12 +290,7 @@ Public Class PriCreateNew
         ClsDia.Checked = GenRegistry.RegGetValue("BELSARO", "Create", "ClsDia", True)
 
         '*** Check for drawing title
-        If SupExtEditor.Titled(SupExtEditor.ActEdt) Then
-            ' UseRel is set only here. Changing the checkbox afterwards does not change UseRel
-            ' while the dialog stays open.
-            UseRel = RelPth.Checked
-        Else
-            UseRel = False
+        If Not SupExtEditor.Titled(SupExtEditor.ActEdt) Then
             ' An untitled drawing has no path, so a relative path cannot be built.
             RelPth.Enabled = False
         End If

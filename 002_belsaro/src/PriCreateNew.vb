@@ -9,7 +9,6 @@ Imports Autodesk.AutoCAD.Geometry
 ''' restored at load and saved on close.
 ''' </summary>
 Public Class PriCreateNew
-    Private UseRel As Boolean = False
     Private IsInit As Boolean = True
 
 #Region "FORM CONTROLS"
@@ -658,12 +657,9 @@ Public Class PriCreateNew
         ClsDia.Checked = CBool(RegGetValue("BELSARO", "Create", "ClsDia", True))
 
         'Check for relative path option
-        If Titled(ActEdt()) Then
+        If Not Titled(ActEdt()) Then
             ' A relative path needs a saved drawing to be relative to. Untitled drawings therefore
-            ' turn the option off and disable it.
-            UseRel = RelPth.Checked
-        Else
-            UseRel = False
+            ' have the option disabled.
             RelPth.Enabled = False
         End If
 
