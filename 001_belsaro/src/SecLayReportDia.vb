@@ -89,6 +89,7 @@ Public Class SecLayReportDia
                 ' alphabetically by layer name.
                 ExlList.Sort()
                 Dim LayTbl As LayerTable = ActDbs.LayerTableId.GetObject(OpenMode.ForRead)
+                LayTbl.GenerateUsageData()
                 ProgressInit(ActEdt, "Processing: ", ExlList.Count)
                 For Index As Integer = 0 To ExlList.Count - 1
                     Dim ExlLay As String = ExlList.Item(Index)

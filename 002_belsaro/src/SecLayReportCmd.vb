@@ -31,6 +31,7 @@ Public Module SecLayReportCmd
                     Dim theSortedDictionary As SortedDictionary(Of String, ObjectId) = New SortedDictionary(Of String, ObjectId)
 
                     Dim theLayerTable As LayerTable = ActDbs().LayerTableId.GetObject(OpenMode.ForRead)
+                    theLayerTable.GenerateUsageData()
                     Dim theLinetypeTable As LinetypeTable = ActDbs().LinetypeTableId.GetObject(OpenMode.ForRead)
 
                     For Each theLayerId As ObjectId In theLayerTable

@@ -100,6 +100,7 @@ Public Class SecLayReportDia
                 CadLyl.Sort()
                 ' The rows follow the sorted name list, not the order of the layer table.
                 Dim CadRtb As LayerTable = ActDbs.LayerTableId.GetObject(OpenMode.ForRead) 'réteg tábla
+                CadRtb.GenerateUsageData()
                 ProgressInit(ActEdt, "Processing: ", CadLyl.Count)
                 'rétegek feldolgozása
                 For i = 0 To CadLyl.Count - 1

@@ -11,12 +11,13 @@ Imports Xunit
 <Collection("Host")>
 Public Class LayerTests
 
-    ''' <summary>Layers of every kind of property, and an xref's layer.</summary>
+    ''' <summary>Layers of every kind of property, and an xref's layer; only Walls has an entity.</summary>
     Private Shared ReadOnly LayDwg As String() = {
         "LTYPE name=DASHED desc=""Dashed __ __"" pattern=.5,-.25",
         "LAYER name=Walls color=1 ltype=DASHED lw=50 off=1 locked=1 plot=0 transp=127 desc=""Outer walls""",
         "LAYER name=Trees color=30,140,60 frozen=1",
-        "LAYER name=Site|Grid color=3"}
+        "LAYER name=Site|Grid color=3",
+        "LINE h=1A0 layer=Walls from=0,0 to=1,0"}
 
     <Fact>
     Public Sub LayerReportWritesLayersAndImagesToTheSelection()
@@ -53,7 +54,7 @@ Public Class LayerTests
         OpenDrawing("LayerTests-flags.dwg", LayDwg)
         ExcelOn(MakeBook("LayerTests-flags.xlsx"), "Sheet1!A1")
         Dim ChkNms = {"IncSta", "IncOnn", "IncFrz", "IncLok", "IncCol", "IncLtp", "IncLwt", "IncTrn", "IncPls", "IncPlt", "IncDes", "UseBmp", "AddXrf"}
-        Dim ChkSet = {False, True, True, True, False, False, False, False, False, True, False, False, True}
+        Dim ChkSet = {True, True, True, True, False, False, False, False, False, True, False, False, True}
         Dim ChkLod As Boolean() = Nothing
         Using DlgDrv As New Dialogs
             DlgDrv.OnForm(Of belsaro.SecLayReportDia)(
@@ -78,11 +79,11 @@ Public Class LayerTests
         Assert.False(CBool(belsaro.AppConsSupp.RegGetValue("BELSARO", "LayReport", "UseBmp", True)))
         Using Bok As New XLWorkbook(SaveExcel())
             Dim Sht = Bok.Worksheet("Sheet1")
-            Assert.Equal({"Name", "On", "Freeze", "Lock", "Plot"}, RowText(Sht, 1, 1, 5))
-            ' With the xref's layers; On is the opposite of the layer's Off.
-            Assert.Equal({"Site|Grid", "Y", "N", "N", "Y"}, RowText(Sht, 3, 1, 5))
-            Assert.Equal({"Trees", "Y", "Y", "N", "Y"}, RowText(Sht, 4, 1, 5))
-            Assert.Equal({"Walls", "N", "N", "Y", "N"}, RowText(Sht, 5, 1, 5))
+            Assert.Equal({"Status", "Name", "On", "Freeze", "Lock", "Plot"}, RowText(Sht, 1, 1, 6))
+            ' With the xref's layers; On is the opposite of the layer's Off; a layer without entities is unused.
+            Assert.Equal({"N", "Site|Grid", "Y", "N", "N", "Y"}, RowText(Sht, 3, 1, 6))
+            Assert.Equal({"N", "Trees", "Y", "Y", "N", "Y"}, RowText(Sht, 4, 1, 6))
+            Assert.Equal({"Y", "Walls", "N", "N", "Y", "N"}, RowText(Sht, 5, 1, 6))
             Assert.Empty(Sht.Pictures)
         End Using
     End Sub
@@ -150,6 +151,7 @@ Public Class LayerTests
             Assert.Equal({"Status", "Name", "On", "Freeze", "Lock", "Color", "Linetype", "Lineweight", "Transparency", "PlotStyle", "Plot", "NewVP", "Description"}, RowText(Sht, 1, 1, 13))
             Assert.Equal({"TRUE", "0", "TRUE", "FALSE", "FALSE", "7", "Continuous", "Default", "0", "Normal", "TRUE", "False", ""}, RowText(Sht, 2, 1, 13))
             Assert.Equal("Site|Grid", Sht.Cell(3, 2).GetFormattedString)
+            Assert.Equal({"FALSE", "Trees"}, RowText(Sht, 4, 1, 2))
             Assert.Equal({"TRUE", "Walls", "FALSE", "FALSE", "TRUE", "1", "DASHED", "0.50 mm", "50", "Normal", "FALSE", "False", "Outer walls"}, RowText(Sht, 5, 1, 13))
         End Using
     End Sub

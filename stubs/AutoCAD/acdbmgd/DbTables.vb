@@ -340,6 +340,21 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return GetType(LayerTableRecord)
             End Get
         End Property
+
+        ''' <summary>
+        ''' Sets each record's IsUsed: layer 0, the current layer, DEFPOINTS and the layers that an
+        ''' entity of any block is on.
+        ''' </summary>
+        Public Sub GenerateUsageData()
+            Dim UseIds As New HashSet(Of ObjectId) From {Stub.Dbs.LayerZero, Stub.Dbs.Clayer}
+            For Each DbsEnt As Entity In Stub.Dbs.AllObjects().OfType(Of Entity)()
+                If Not DbsEnt.EntLay.IsNull Then UseIds.Add(DbsEnt.EntLay)
+            Next
+            For Each RecOid As ObjectId In RecIds
+                Dim LayRec As LayerTableRecord = DirectCast(RecOid.Stb.Obj, LayerTableRecord)
+                LayRec.LayUse = UseIds.Contains(RecOid) OrElse LayRec.RecNam.Equals("Defpoints", StringComparison.OrdinalIgnoreCase)
+            Next
+        End Sub
     End Class
 
     Public NotInheritable Class LayerTableRecord
@@ -354,6 +369,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Friend LayTrs As New Transparency(CByte(255))
         Friend LayDsc As String = ""
         Friend LayVpv As Boolean
+        Friend LayUse As Boolean = True
 
         Public Sub New()
         End Sub
@@ -396,13 +412,10 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             End Set
         End Property
 
-        ''' <summary>
-        ''' As in AutoCAD without a call to GenerateUsageData (which the stand-in does not offer):
-        ''' every layer counts as used.
-        ''' </summary>
+        ''' <summary>As in AutoCAD, every layer counts as used until the table's GenerateUsageData.</summary>
         Public ReadOnly Property IsUsed As Boolean
             Get
-                Return True
+                Return LayUse
             End Get
         End Property
 
