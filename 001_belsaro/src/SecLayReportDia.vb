@@ -72,7 +72,7 @@ Public Class SecLayReportDia
                 ' folder first.
                 If UseBmp.Checked Then
                     My.Resources._LayUse.Save(BmpUse)
-                    My.Resources._LayUnl.Save(BmpUNu)
+                    My.Resources._LayUnu.Save(BmpUNu)
                     My.Resources._LayFrz.Save(BmpFrz)
                     My.Resources._LayLoc.Save(BmpLoc)
                     My.Resources._LayNop.Save(BmpNop)

@@ -82,7 +82,7 @@ Public Class SecLayReportDia
                     ' These files exist only so AddPicture can load them. Because the pictures are
                     ' embedded, the files are deleted again once the loop ends.
                     My.Resources._LayUse.Save(ExcUsd)
-                    My.Resources._LayUnl.Save(ExcUnd)
+                    My.Resources._LayUnu.Save(ExcUnd)
                     My.Resources._LayFrz.Save(ExcFzd)
                     My.Resources._LayLoc.Save(ExcLkd)
                     My.Resources._LayNop.Save(ExcNpd)

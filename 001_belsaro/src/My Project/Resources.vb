@@ -25,6 +25,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property _LayUnu As Bitmap
+            Get
+                Return BlankImage()
+            End Get
+        End Property
+
         Friend ReadOnly Property _LayFrz As Bitmap
             Get
                 Return BlankImage()
