@@ -23,8 +23,8 @@ Public Module SecPropLinkSupp
     Private Const DicNam As String = "DSXLTOOL3EXP"
 
     ''' <summary>
-    ''' SrcExp has the form SECTION(search).PROPERTY, e.g. "BLOCK(DOOR).COUNT". It must contain a
-    ''' dot, or reading ObjRul(1) throws. The result is Nothing when no entity matches.
+    ''' SrcExp has the form SECTION(search).PROPERTY, e.g. "BLOCK(DOOR).COUNT". The property follows
+    ''' the last dot, so the search may hold dots. The result is Nothing when no entity matches.
     ''' </summary>
     Public Function EvalExpression(SrcExp As String) As Object
 
@@ -32,8 +32,8 @@ Public Module SecPropLinkSupp
 
         Dim ObjRul() As String = SrcExp.Split(CType(".", Char))
 
-        Dim ObjSec As String = ObjRul(0)
-        Dim PrpNam As String = ObjRul(1)
+        Dim ObjSec As String = String.Join(".", ObjRul, 0, ObjRul.Length - 1)
+        Dim PrpNam As String = ObjRul(ObjRul.Length - 1)
 
         Dim ObjSrh As String = String.Empty
 
@@ -73,7 +73,7 @@ Public Module SecPropLinkSupp
 
                 Dim CalVal As Double = 0D
 
-                Using acDb As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+                Dim acDb As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
                     Using acTrans As Transaction = acDb.TransactionManager.StartTransaction()
                         Dim EntObj As Autodesk.AutoCAD.DatabaseServices.Entity
                         For Each SelID As ObjectId In PrmRes.Value.GetObjectIds
@@ -87,7 +87,6 @@ Public Module SecPropLinkSupp
                             End Try
                         Next
                     End Using
-                End Using
 
                 Result = CalVal
             Case "SYSVAR"
@@ -141,7 +140,7 @@ Public Module SecPropLinkSupp
 
     Public Sub UpdateAll()
         WrkCol.Clear()
-        Using acDb As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+        Dim acDb As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
             Using acTrans As Transaction = acDb.TransactionManager.StartTransaction()
 
                 Using ActDbd As DBDictionary = acTrans.GetObject(acDb.NamedObjectsDictionaryId, OpenMode.ForRead)
@@ -168,7 +167,6 @@ Public Module SecPropLinkSupp
                 End Using
 
             End Using
-        End Using
 
         If WrkCol.Count <= 0 Then Exit Sub
 

@@ -122,7 +122,7 @@ Public Class SecPropLinkMgr
         ' Divide. Reordering the FactorOption items changes the meaning of rules already saved in
         ' drawings.
         TmpRec.FacOpt = FactorOption.SelectedIndex
-        TmpRec.FacVal = FactorValue.Text
+        Single.TryParse(FactorValue.Text, TmpRec.FacVal)
 
         ValStr = ""
         ValObj = SecPropLinkSupp.EvalExpression(TmpRul)
@@ -212,8 +212,8 @@ Public Class SecPropLinkMgr
 
         'Object rule
         Items = TmpRec.ExpRul.Split(".")
-        ObjTyp = Items(0)
-        ObjPrp = Items(1)
+        ObjTyp = String.Join(".", Items, 0, Items.Length - 1)
+        ObjPrp = Items(Items.Length - 1)
         ObjKey = ""
         If InStr(ObjTyp, "(") <> 0 Then
             Dim LftSid As Integer = InStr(ObjTyp, "(")
@@ -251,7 +251,7 @@ Public Class SecPropLinkMgr
         TmpRec.XlsCel = CelNam.Text
         'NumFrm
         TmpRec.FacOpt = FactorOption.SelectedIndex
-        TmpRec.FacVal = FactorValue.Text
+        Single.TryParse(FactorValue.Text, TmpRec.FacVal)
         ' The assignment back is required because TmpRec is a copy of the structure, not a
         ' reference to the list entry.
         WrkCol.Item(ExpLst.SelectedIndex) = TmpRec
@@ -453,7 +453,7 @@ Public Class SecPropLinkMgr
 
     Private Sub XRecordRead()
         WrkCol.Clear()
-        Using datAct As Database = Application.DocumentManager.MdiActiveDocument.Database
+        Dim datAct As Database = Application.DocumentManager.MdiActiveDocument.Database
             Using tscAct As Transaction = datAct.TransactionManager.StartTransaction
                 Using dctNod As DBDictionary = tscAct.GetObject(datAct.NamedObjectsDictionaryId, OpenMode.ForRead)
                     If dctNod.Contains(SecPropLinkMgr.DicNam) Then
@@ -483,12 +483,11 @@ Public Class SecPropLinkMgr
                     End If
                 End Using
             End Using
-        End Using
     End Sub
 
     Private Sub XRecordWrite()
         'Write to the AutoCAD database
-        Using datAct As Database = Application.DocumentManager.MdiActiveDocument.Database
+        Dim datAct As Database = Application.DocumentManager.MdiActiveDocument.Database
             Using tscAct As Transaction = datAct.TransactionManager.StartTransaction
                 'Update the main dictionary
                 Using dctNod As DBDictionary = tscAct.GetObject(datAct.NamedObjectsDictionaryId, OpenMode.ForWrite)
@@ -529,7 +528,6 @@ Public Class SecPropLinkMgr
                 End Using
                 tscAct.Commit()
             End Using
-        End Using
     End Sub
 
     ''' <summary>

@@ -212,15 +212,15 @@ Public Class AnnoPropTests
         Dim BokPth = NameBook(MakeBook("AnnoPropTests-prop.xlsx", "A1", "x"), "PrpCnt", "A1", "PrpAre", "A2", "PrpNam", "A3", "PrpTxt", "A4")
         OpenDrawing("AnnoPropTests-prop.dwg",
                     "BLOCK name=DOOR", "LINE from=0,0 to=1,0", "ENDBLOCK",
-                    "LAYER name=ROOMS",
+                    "LAYER name=ROOMS.1",
                     "INSERT h=1B0 block=DOOR at=0,0", "INSERT h=1B1 block=DOOR at=5,0", "INSERT h=1B2 block=DOOR at=10,0",
-                    "LWPOLYLINE h=1B3 layer=ROOMS closed=1 v=0,0 v=5,0 v=5,2.5 v=0,2.5",
-                    "LWPOLYLINE h=1B4 layer=ROOMS closed=1 v=0,0 v=1,0 v=1,1 v=0,1",
+                    "LWPOLYLINE h=1B3 layer=ROOMS.1 closed=1 v=0,0 v=5,0 v=5,2.5 v=0,2.5",
+                    "LWPOLYLINE h=1B4 layer=ROOMS.1 closed=1 v=0,0 v=1,0 v=1,1 v=0,1",
                     "TEXT h=1B5 at=0,10 height=2.5 text=hello", "XDATA 1001=DSAC_SRCKEY 1000=K1",
                     "TEXT h=1B6 at=0,20 height=2.5 text=other", "XDATA 1001=DSAC_SRCKEY 1000=K2",
                     "DICT path=DSXLTOOL3EXP",
                     $"XRECORD path=DSXLTOOL3EXP/00000 300=BLOCK(DOOR).COUNT 301=""{BokPth}"" 302=PrpCnt 303=3 304=10",
-                    $"XRECORD path=DSXLTOOL3EXP/00001 300=LAYER(ROOMS).AREA 301=""{BokPth}"" 302=PrpAre 303=3 304=2",
+                    $"XRECORD path=DSXLTOOL3EXP/00001 300=LAYER(ROOMS.1).AREA 301=""{BokPth}"" 302=PrpAre 303=3 304=2",
                     $"XRECORD path=DSXLTOOL3EXP/00002 300=SYSVAR.DWGNAME 301=""{BokPth}"" 302=PrpNam 303=0 304=0",
                     $"XRECORD path=DSXLTOOL3EXP/00003 300=TEXT(K1).TEXTSTRING 301=""{BokPth}"" 302=PrpTxt 303=0 304=0")
         ExcelOn()
@@ -256,11 +256,12 @@ Public Class AnnoPropTests
                     "TEXT h=1C2 at=0,10 height=2.5 text=hello", "XDATA 1001=DSAC_SRCKEY 1000=K7",
                     "LINE h=1C3 from=0,20 to=10,20",
                     "DICT path=DSXLTOOL3EXP",
-                    $"XRECORD path=DSXLTOOL3EXP/00000 300=SYSVAR.DWGPREFIX 301=""{BokPth}"" 302=OldPfx 303=0 304=0",
+                    $"XRECORD path=DSXLTOOL3EXP/00000 300=LAYER(A.B).AREA 301=""{BokPth}"" 302=OldAre 303=3 304=2",
                     $"XRECORD path=DSXLTOOL3EXP/00001 300=SYSVAR.DWGNAME 301=""{BokPth}"" 302=OldNam 303=0 304=0")
         ExcelOn(BokPth, "Sheet1!B2")
         Dim OldCnt = 0
         Dim AddLst As New List(Of String)
+        Dim RulTxt = ""
         Using DlgDrv As New Dialogs
             DlgDrv.OnForm(Of belsaro.SecPropLinkMgr)(
                 Sub(Frm)
@@ -278,11 +279,13 @@ Public Class AnnoPropTests
                     Ctl(Of ComboBox)(Frm, "ObjProps").SelectedItem = "LENGTH"
                     Press(Frm, "ExpAdd")
                     AddLst.AddRange(ExpLst.Items.Cast(Of String))
-                    ' Change the cell of the second stored link, delete the first, sort.
+                    ' Change the cell of the second stored link (a factor that is no number counts 0), delete the first, sort.
                     ExpLst.SelectedIndex = 1
                     Ctl(Of TextBox)(Frm, "CelNam").Text = "NewNam"
+                    Ctl(Of TextBox)(Frm, "FactorValue").Text = "x2"
                     Press(Frm, "ExpUpd")
                     ExpLst.SelectedIndex = 0
+                    RulTxt = Ctl(Of Label)(Frm, "RuleLabel").Text & " " & Ctl(Of TextBox)(Frm, "FactorValue").Text
                     Press(Frm, "ExpDel")
                     Press(Frm, "ExpSrt")
                     Press(Frm, "Accept")
@@ -297,11 +300,13 @@ Public Class AnnoPropTests
             Assert.Empty(DlgDrv.Boxes)
         End Using
         Assert.Equal(2, OldCnt)
+        ' The rule's property follows its last dot; the layer's name holds one.
+        Assert.Equal($"Rule: LAYER(A.B).AREA {2:0.0000}", RulTxt)
         ' The text's key is reused; the line gets a new one.
         Assert.Equal({"K7"}, XdaOf("1C2", "DSAC_SRCKEY"))
         Dim NewKey = XdaOf("1C3", "DSAC_SRCKEY").Single
         Assert.Matches("^[0-9]{17}$", NewKey)
-        Assert.Equal({"SYSVAR.DWGPREFIX", "SYSVAR.DWGNAME", "BLOCK(DOOR).COUNT", "TEXT(K7).TEXTSTRING", $"LINE({NewKey}).LENGTH"}, AddLst)
+        Assert.Equal({"LAYER(A.B).AREA", "SYSVAR.DWGNAME", "BLOCK(DOOR).COUNT", "TEXT(K7).TEXTSTRING", $"LINE({NewKey}).LENGTH"}, AddLst)
         Dim StoLnk = StoredLinks()
         Assert.Equal(4, StoLnk.Count)
         Assert.StartsWith($"00000:BLOCK(DOOR).COUNT|{BokPth}|XLTOOL_", StoLnk(0))
